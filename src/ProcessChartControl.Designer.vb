@@ -1,0 +1,394 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ProcessChartControl
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
+        Dim Series1 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series2 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series3 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series4 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series5 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series6 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series7 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series8 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series9 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series10 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series11 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series12 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series13 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series14 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series15 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series16 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series17 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series18 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series19 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series20 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series21 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series22 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series23 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series24 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series25 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series26 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series27 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series28 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series29 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series30 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series31 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series32 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series33 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Series34 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim Title1 As System.Windows.Forms.DataVisualization.Charting.Title = New System.Windows.Forms.DataVisualization.Charting.Title()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Me.Chart1 = New System.Windows.Forms.DataVisualization.Charting.Chart()
+        Me.DataGridViewStatistics = New System.Windows.Forms.DataGridView()
+        Me.onoff = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.CH = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Avg = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Max = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Min = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Sigma = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.WaveButton = New System.Windows.Forms.Button()
+        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DataGridViewStatistics, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'Chart1
+        '
+        ChartArea1.AxisX.LabelAutoFitStyle = CType(((System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.IncreaseFont Or System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.DecreaseFont) _
+            Or System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.WordWrap), System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles)
+        ChartArea1.AxisX.LabelStyle.Format = "0.###"
+        ChartArea1.AxisX.ScrollBar.Size = 12.0R
+        ChartArea1.AxisY.LabelAutoFitStyle = CType(((System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.IncreaseFont Or System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.DecreaseFont) _
+            Or System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles.WordWrap), System.Windows.Forms.DataVisualization.Charting.LabelAutoFitStyles)
+        ChartArea1.AxisY.ScrollBar.Size = 12.0R
+        ChartArea1.CursorY.Interval = 0.1R
+        ChartArea1.CursorY.IsUserEnabled = True
+        ChartArea1.CursorY.IsUserSelectionEnabled = True
+        ChartArea1.InnerPlotPosition.Auto = False
+        ChartArea1.InnerPlotPosition.Height = 70.0!
+        ChartArea1.InnerPlotPosition.Width = 89.0!
+        ChartArea1.InnerPlotPosition.X = 11.0!
+        ChartArea1.InnerPlotPosition.Y = 8.0!
+        ChartArea1.Name = "ChartArea1"
+        ChartArea1.Position.Auto = False
+        ChartArea1.Position.Height = 90.0!
+        ChartArea1.Position.Width = 92.0!
+        ChartArea1.Position.X = 5.0!
+        ChartArea1.Position.Y = 8.0!
+        Me.Chart1.ChartAreas.Add(ChartArea1)
+        Me.Chart1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Chart1.Location = New System.Drawing.Point(0, 0)
+        Me.Chart1.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.Chart1.Name = "Chart1"
+        Series1.ChartArea = "ChartArea1"
+        Series1.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series1.IsVisibleInLegend = False
+        Series1.Name = "Series1"
+        Series2.ChartArea = "ChartArea1"
+        Series2.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series2.IsVisibleInLegend = False
+        Series2.Name = "Series2"
+        Series3.ChartArea = "ChartArea1"
+        Series3.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series3.IsVisibleInLegend = False
+        Series3.Name = "Series3"
+        Series4.ChartArea = "ChartArea1"
+        Series4.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series4.IsVisibleInLegend = False
+        Series4.Name = "Series4"
+        Series5.ChartArea = "ChartArea1"
+        Series5.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series5.IsVisibleInLegend = False
+        Series5.Name = "Series5"
+        Series6.ChartArea = "ChartArea1"
+        Series6.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series6.IsVisibleInLegend = False
+        Series6.Name = "Series6"
+        Series7.ChartArea = "ChartArea1"
+        Series7.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series7.IsVisibleInLegend = False
+        Series7.Name = "Series7"
+        Series8.ChartArea = "ChartArea1"
+        Series8.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series8.IsVisibleInLegend = False
+        Series8.Name = "Series8"
+        Series9.ChartArea = "ChartArea1"
+        Series9.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series9.Name = "Series9"
+        Series10.ChartArea = "ChartArea1"
+        Series10.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series10.Name = "Series10"
+        Series11.ChartArea = "ChartArea1"
+        Series11.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series11.Name = "Series11"
+        Series12.ChartArea = "ChartArea1"
+        Series12.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series12.Name = "Series12"
+        Series13.ChartArea = "ChartArea1"
+        Series13.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series13.Name = "Series13"
+        Series14.ChartArea = "ChartArea1"
+        Series14.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series14.Name = "Series14"
+        Series15.ChartArea = "ChartArea1"
+        Series15.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series15.Name = "Series15"
+        Series16.ChartArea = "ChartArea1"
+        Series16.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series16.Name = "Series16"
+        Series17.ChartArea = "ChartArea1"
+        Series17.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series17.Name = "Series17"
+        Series18.ChartArea = "ChartArea1"
+        Series18.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series18.Name = "Series18"
+        Series19.ChartArea = "ChartArea1"
+        Series19.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series19.Name = "Series19"
+        Series20.ChartArea = "ChartArea1"
+        Series20.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series20.Name = "Series20"
+        Series21.ChartArea = "ChartArea1"
+        Series21.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series21.Name = "Series21"
+        Series22.ChartArea = "ChartArea1"
+        Series22.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series22.Name = "Series22"
+        Series23.ChartArea = "ChartArea1"
+        Series23.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series23.Name = "Series23"
+        Series24.ChartArea = "ChartArea1"
+        Series24.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series24.Name = "Series24"
+        Series25.ChartArea = "ChartArea1"
+        Series25.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series25.Name = "Series25"
+        Series26.ChartArea = "ChartArea1"
+        Series26.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series26.Name = "Series26"
+        Series27.ChartArea = "ChartArea1"
+        Series27.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series27.Name = "Series27"
+        Series28.ChartArea = "ChartArea1"
+        Series28.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series28.Name = "Series28"
+        Series29.ChartArea = "ChartArea1"
+        Series29.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series29.Name = "Series29"
+        Series30.ChartArea = "ChartArea1"
+        Series30.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series30.Name = "Series30"
+        Series31.ChartArea = "ChartArea1"
+        Series31.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series31.Name = "Series31"
+        Series32.ChartArea = "ChartArea1"
+        Series32.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series32.Name = "Series32"
+        Series33.ChartArea = "ChartArea1"
+        Series33.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series33.Name = "Series33"
+        Series34.ChartArea = "ChartArea1"
+        Series34.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
+        Series34.Name = "Series34"
+        Me.Chart1.Series.Add(Series1)
+        Me.Chart1.Series.Add(Series2)
+        Me.Chart1.Series.Add(Series3)
+        Me.Chart1.Series.Add(Series4)
+        Me.Chart1.Series.Add(Series5)
+        Me.Chart1.Series.Add(Series6)
+        Me.Chart1.Series.Add(Series7)
+        Me.Chart1.Series.Add(Series8)
+        Me.Chart1.Series.Add(Series9)
+        Me.Chart1.Series.Add(Series10)
+        Me.Chart1.Series.Add(Series11)
+        Me.Chart1.Series.Add(Series12)
+        Me.Chart1.Series.Add(Series13)
+        Me.Chart1.Series.Add(Series14)
+        Me.Chart1.Series.Add(Series15)
+        Me.Chart1.Series.Add(Series16)
+        Me.Chart1.Series.Add(Series17)
+        Me.Chart1.Series.Add(Series18)
+        Me.Chart1.Series.Add(Series19)
+        Me.Chart1.Series.Add(Series20)
+        Me.Chart1.Series.Add(Series21)
+        Me.Chart1.Series.Add(Series22)
+        Me.Chart1.Series.Add(Series23)
+        Me.Chart1.Series.Add(Series24)
+        Me.Chart1.Series.Add(Series25)
+        Me.Chart1.Series.Add(Series26)
+        Me.Chart1.Series.Add(Series27)
+        Me.Chart1.Series.Add(Series28)
+        Me.Chart1.Series.Add(Series29)
+        Me.Chart1.Series.Add(Series30)
+        Me.Chart1.Series.Add(Series31)
+        Me.Chart1.Series.Add(Series32)
+        Me.Chart1.Series.Add(Series33)
+        Me.Chart1.Series.Add(Series34)
+        Me.Chart1.Size = New System.Drawing.Size(610, 381)
+        Me.Chart1.TabIndex = 4
+        Me.Chart1.Text = "Chart1"
+        Title1.Name = "Title1"
+        Title1.Position.Auto = False
+        Title1.Position.Height = 15.0!
+        Title1.Position.Width = 90.0!
+        Title1.Position.X = 7.0!
+        Title1.Position.Y = 3.0!
+        Me.Chart1.Titles.Add(Title1)
+        '
+        'DataGridViewStatistics
+        '
+        Me.DataGridViewStatistics.AllowUserToAddRows = False
+        Me.DataGridViewStatistics.AllowUserToDeleteRows = False
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        Me.DataGridViewStatistics.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.DataGridViewStatistics.BackgroundColor = System.Drawing.SystemColors.Control
+        Me.DataGridViewStatistics.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.DataGridViewStatistics.ClipboardCopyMode = System.Windows.Forms.DataGridViewClipboardCopyMode.EnableAlwaysIncludeHeaderText
+        DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Control
+        DataGridViewCellStyle2.ForeColor = System.Drawing.SystemColors.WindowText
+        DataGridViewCellStyle2.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridViewStatistics.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
+        Me.DataGridViewStatistics.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridViewStatistics.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.onoff, Me.CH, Me.Avg, Me.Max, Me.Min, Me.Sigma})
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
+        DataGridViewCellStyle3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        DataGridViewCellStyle3.ForeColor = System.Drawing.SystemColors.ControlText
+        DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DataGridViewStatistics.DefaultCellStyle = DataGridViewCellStyle3
+        Me.DataGridViewStatistics.Dock = System.Windows.Forms.DockStyle.Right
+        Me.DataGridViewStatistics.Location = New System.Drawing.Point(620, 0)
+        Me.DataGridViewStatistics.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
+        Me.DataGridViewStatistics.Name = "DataGridViewStatistics"
+        Me.DataGridViewStatistics.RowHeadersWidth = 18
+        Me.DataGridViewStatistics.RowTemplate.Height = 18
+        Me.DataGridViewStatistics.Size = New System.Drawing.Size(482, 381)
+        Me.DataGridViewStatistics.TabIndex = 3
+        '
+        'onoff
+        '
+        Me.onoff.HeaderText = ""
+        Me.onoff.Name = "onoff"
+        Me.onoff.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.onoff.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.onoff.Width = 20
+        '
+        'CH
+        '
+        Me.CH.HeaderText = "CH"
+        Me.CH.Name = "CH"
+        Me.CH.ReadOnly = True
+        Me.CH.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.CH.Width = 25
+        '
+        'Avg
+        '
+        DataGridViewCellStyle4.Format = "N1"
+        DataGridViewCellStyle4.NullValue = Nothing
+        Me.Avg.DefaultCellStyle = DataGridViewCellStyle4
+        Me.Avg.HeaderText = "Avg."
+        Me.Avg.Name = "Avg"
+        Me.Avg.ReadOnly = True
+        Me.Avg.Width = 45
+        '
+        'Max
+        '
+        DataGridViewCellStyle5.Format = "N1"
+        DataGridViewCellStyle5.NullValue = Nothing
+        Me.Max.DefaultCellStyle = DataGridViewCellStyle5
+        Me.Max.HeaderText = "Max"
+        Me.Max.Name = "Max"
+        Me.Max.ReadOnly = True
+        Me.Max.Width = 45
+        '
+        'Min
+        '
+        DataGridViewCellStyle6.Format = "N1"
+        DataGridViewCellStyle6.NullValue = Nothing
+        Me.Min.DefaultCellStyle = DataGridViewCellStyle6
+        Me.Min.HeaderText = "Min"
+        Me.Min.Name = "Min"
+        Me.Min.ReadOnly = True
+        Me.Min.Width = 45
+        '
+        'Sigma
+        '
+        DataGridViewCellStyle7.Format = "N3"
+        DataGridViewCellStyle7.NullValue = Nothing
+        Me.Sigma.DefaultCellStyle = DataGridViewCellStyle7
+        Me.Sigma.HeaderText = "Sigma"
+        Me.Sigma.Name = "Sigma"
+        Me.Sigma.ReadOnly = True
+        Me.Sigma.Width = 50
+        '
+        'WaveButton
+        '
+        Me.WaveButton.Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.WaveButton.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.WaveButton.Location = New System.Drawing.Point(0, 0)
+        Me.WaveButton.Margin = New System.Windows.Forms.Padding(0)
+        Me.WaveButton.Name = "WaveButton"
+        Me.WaveButton.Size = New System.Drawing.Size(62, 33)
+        Me.WaveButton.TabIndex = 5
+        Me.WaveButton.Text = "波形"
+        Me.WaveButton.UseVisualStyleBackColor = True
+        Me.WaveButton.Visible = False
+        '
+        'ProcessChartControl
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(10.0!, 18.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.WaveButton)
+        Me.Controls.Add(Me.Chart1)
+        Me.Controls.Add(Me.DataGridViewStatistics)
+        Me.Name = "ProcessChartControl"
+        Me.Size = New System.Drawing.Size(1102, 381)
+        CType(Me.Chart1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DataGridViewStatistics, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents DataGridViewStatistics As System.Windows.Forms.DataGridView
+    Friend WithEvents onoff As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CH As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Avg As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Max As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Min As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Sigma As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents WaveButton As Button
+    Friend WithEvents 座標軸設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 閾値線設定ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+End Class
