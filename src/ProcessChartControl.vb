@@ -484,7 +484,7 @@ Public Class ProcessChartControl
     Private Sub Chart1_Resize(sender As Object, e As System.EventArgs) Handles Chart1.Resize
         Dim ChartArea As ChartArea
         ChartArea = Chart1.ChartAreas(0)
-        Dim p As Position
+        Dim p As ElementPosition
         p = ChartArea.Position
 
     End Sub

@@ -190,6 +190,7 @@ Partial Public Class Statistics
         FlowLayoutPanel1.Controls("StatisticsChartControl" + 12.ToString()).Visible = My.Settings.CheckBox12
         ' Only the column count is restored here. Layout happens on the next Resize.
         FormColumns = My.Settings.FormColumn
+        FlowParameterSetting()
 
     End Sub
 

@@ -41,8 +41,8 @@ Partial Public Class Statistics
             For i = 1 To n2
                 ' Starting at ChartCount adds only shots not yet drawn, so earlier points are
                 ' never added twice.
-                For j = ChartCount To IntegDat.Item(i).Count - 1
-                    StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).Points.Add(IntegDat.Item(i).Item(j))
+                For j = ChartCount To IntegDat(i).Count - 1
+                    StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).Points.Add(IntegDat(i).Item(j))
                     ' Option Compare Text makes this test case-insensitive, so "ng" also marks the
                     ' shot.
                     If ShotNGJudge(j) = "NG" Then
@@ -71,8 +71,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To PkPrs.Item(i).Count - 1
-                    StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points.Add(PkPrs.Item(i).Item(j))
+                For j = ChartCount To PkPrs(i).Count - 1
+                    StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points.Add(PkPrs(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -94,8 +94,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To IntegPkDat.Item(i).Count - 1
-                    StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points.Add(IntegPkDat.Item(i).Item(j))
+                For j = ChartCount To IntegPkDat(i).Count - 1
+                    StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points.Add(IntegPkDat(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -116,8 +116,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To PkTime.Item(i).Count - 1
-                    StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points.Add(PkTime.Item(i).Item(j))
+                For j = ChartCount To PkTime(i).Count - 1
+                    StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points.Add(PkTime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -139,8 +139,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To SectionAve.Item(i).Count - 1
-                    StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points.Add(SectionAve.Item(i).Item(j))
+                For j = ChartCount To SectionAve(i).Count - 1
+                    StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points.Add(SectionAve(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -162,8 +162,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To SectionInteg1.Item(i).Count - 1
-                    StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg1.Item(i).Item(j))
+                For j = ChartCount To SectionInteg1(i).Count - 1
+                    StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg1(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -185,8 +185,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To SectionInteg2.Item(i).Count - 1
-                    StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg2.Item(i).Item(j))
+                For j = ChartCount To SectionInteg2(i).Count - 1
+                    StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg2(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -208,8 +208,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To PointMoni.Item(i).Count - 1
-                    StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points.Add(PointMoni.Item(i).Item(j))
+                For j = ChartCount To PointMoni(i).Count - 1
+                    StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points.Add(PointMoni(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -231,8 +231,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To EjctDat.Item(i).Count - 1
-                    StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points.Add(EjctDat.Item(i).Item(j))
+                For j = ChartCount To EjctDat(i).Count - 1
+                    StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points.Add(EjctDat(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -254,8 +254,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To RiseTime.Item(i).Count - 1
-                    StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points.Add(RiseTime.Item(i).Item(j))
+                For j = ChartCount To RiseTime(i).Count - 1
+                    StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points.Add(RiseTime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
@@ -277,8 +277,8 @@ Partial Public Class Statistics
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
-                For j = ChartCount To Falltime.Item(i).Count - 1
-                    StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points.Add(Falltime.Item(i).Item(j))
+                For j = ChartCount To Falltime(i).Count - 1
+                    StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points.Add(Falltime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
                         StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
                         StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5

@@ -36,8 +36,8 @@ Partial Public Class Statistics
     Dim ProcessPkPrs(34) As ArrayList
     Dim ProcessIntegDat(34) As ArrayList
 
-    Dim processmode As Byte = 0
-    Dim processsettinglordfirstcount As Integer = 0
+    Public processmode As Byte = 0
+    Public processsettinglordfirstcount As Integer = 0
     Dim MemoryLine(34) As ArrayList
     Dim FormColumns As Integer = 1
     Dim MinimumHeight As Integer = 100
@@ -49,8 +49,8 @@ Partial Public Class Statistics
     Environment.SpecialFolder.LocalApplicationData) & "\Sydazo\TrendViewer"
     Dim inifile As String = inipath & "\TrendViewer.ini"
 
-    Dim ModuleNumber As Integer = 1
-    Dim CH_MaxcountLog As Integer = 0
+    Public ModuleNumber As Integer = 1
+    Public CH_MaxcountLog As Integer = 0
     Dim FlowThreshold1_Flag As Boolean = False
     Dim FlowThreshold2_Flag As Boolean = False
     Dim FlowThreshold3_Flag As Boolean = False

@@ -1,0 +1,63 @@
+' The forms share VB default instances, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>What the tests share: the program's own default instances and small made logs.</summary>
+Friend Module TestSupport
+
+    ''' <summary>The default instances that the program's forms reach as Statistics, ProcessForm, ...</summary>
+    Friend ReadOnly Property Forms As Global.TrendViewerForMPS08B.My.MyProject.MyForms
+        Get
+            Return Global.TrendViewerForMPS08B.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>A new Statistics default instance, shown as the start shows the main form.</summary>
+    Friend Function ShowNewStatistics() As Global.TrendViewerForMPS08B.Statistics
+        Forms.Statistics = Nothing
+        Dim form = Forms.Statistics
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>The measurement types of a statistics log, in the order DataLineRead hands values out.</summary>
+    Friend ReadOnly LogTypes As String() = {"integral", "peak", "peak_integral", "peak_time", "section_average",
+        "section_integral_1", "section_integral_2", "pointMonitor", "eject_Monitor", "RisingTime", "FallingTime"}
+
+    Friend Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "tv-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Friend Function LogHeader(channels As Integer) As String
+        Dim cells As New List(Of String) From {"DateTime", "Interval", "ShotNo", "Judge", "-", "-", "-"}
+        For Each type In LogTypes
+            For ch = 1 To channels
+                cells.Add("CH" & ch & "_" & type)
+            Next
+        Next
+        Return String.Join(",", cells)
+    End Function
+
+    ''' <summary>One shot's line; value(type index, channel) gives each cell.</summary>
+    Friend Function LogLine(time As Date, interval As Double, shot As Integer, judge As String, channels As Integer,
+                            value As Func(Of Integer, Integer, Double)) As String
+        Dim cells As New List(Of String) From {time.ToString("yyyy/MM/dd HH:mm:ss"), interval.ToString(Globalization.CultureInfo.InvariantCulture),
+            shot.ToString(), judge, "0", "0", "0"}
+        For t = 0 To LogTypes.Length - 1
+            For ch = 1 To channels
+                cells.Add(value(t, ch).ToString(Globalization.CultureInfo.InvariantCulture))
+            Next
+        Next
+        Return String.Join(",", cells)
+    End Function
+
+    ''' <summary>Loads a log into Statistics the way the process view hands one back.</summary>
+    Friend Sub LoadLog(form As Global.TrendViewerForMPS08B.Statistics, file As String)
+        form.StatisticsOpenFileName = file
+        form.ProcessfileExist()
+        Application.DoEvents()
+    End Sub
+
+End Module
