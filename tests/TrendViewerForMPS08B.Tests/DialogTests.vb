@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports TrendViewerForMPS08B
 
 ''' <summary>
@@ -51,9 +50,14 @@ Public Class DialogTests
     Public Sub LimitLineDialogOkRedrawsTheLimitsOfThatChart()
         Settings.memoryupline3 = 0
         Settings.memorydownline3 = 0
-        Using form As New Statistics()
-            ' Three shots on the charts, as a loaded log would leave.
-            GetType(Statistics).GetField("ChartCount", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, 3)
+        Settings.Save()
+        Dim folder = NewFolder()
+        Dim log = Path.Combine(folder, "LINE_261201.csv")
+        File.WriteAllLines(log, {LogHeader(1)}.Concat(Enumerable.Range(1, 3).Select(
+            Function(n) LogLine(New Date(2026, 12, 1, 10, 0, n), 30, n, "OK", 1, Function(t, ch) n))))
+        Dim form = ShowNewStatistics()
+        Try
+            LoadLog(form, log)
             Dim dialog As New MarkerLineSettings()
             dialog.Prepare(form.StatisticsChartControl3)
             dialog.UpperNumericUpDowns(2).Value = 25.5D
@@ -65,10 +69,13 @@ Public Class DialogTests
             Assert.Equal({25.5, 25.5, 25.5}, series("Series33").Points.Select(Function(p) p.YValues(0)))
             Assert.Equal({12.0, 12.0, 12.0}, series("Series34").Points.Select(Function(p) p.YValues(0)))
             Assert.Equal(25.5, Settings.memoryupline3)
-        End Using
-        Settings.memoryupline3 = 0
-        Settings.memorydownline3 = 0
-        Settings.Save()
+        Finally
+            form.Close()
+            Settings.memoryupline3 = 0
+            Settings.memorydownline3 = 0
+            Settings.Save()
+            Directory.Delete(folder, True)
+        End Try
     End Sub
 
     <Fact>
