@@ -32,7 +32,9 @@ Namespace Global.Microsoft.VisualBasic.PowerPacks.Printing
         Public Sub Print(ByVal printForm As Form, ByVal printFormOption As PrintOption)
             Dim size As Size = printForm.ClientSize
             _Page = New Bitmap(Math.Max(1, size.Width), Math.Max(1, size.Height))
-            printForm.DrawToBitmap(_Page, New Rectangle(Point.Empty, _Page.Size))
+            Using g As Graphics = Graphics.FromImage(_Page)
+                g.CopyFromScreen(printForm.PointToScreen(Point.Empty), Point.Empty, _Page.Size)
+            End Using
             If PrintAction = PrintAction.PrintToPreview Then
                 Dim preview As New Form With {.Text = DocumentName, .ClientSize = New Size(800, 600), .StartPosition = FormStartPosition.CenterParent}
                 preview.Controls.Add(New PictureBox With {.Dock = DockStyle.Fill, .Image = _Page, .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.Gray})
