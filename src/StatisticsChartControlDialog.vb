@@ -48,11 +48,6 @@ Public Class StatisticsChartControlDialog
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If Not YAutoCheckBox.Checked AndAlso YMinimumNumericUpDown.Value >= YMaximumNumericUpDown.Value Then
-            MsgBox("最大値は最小値より大きくしてください。", MsgBoxStyle.Exclamation, Me.Text)
-            Return
-        End If
-
         Dim target As Chart = TargetChart()
         If target IsNot Nothing Then
             With target.ChartAreas(0)
