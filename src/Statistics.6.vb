@@ -48,6 +48,9 @@ Partial Public Class Statistics
         ReadSr()
         ChartUpdate()
         ChartUpdateLine()
+        ' While a flow sensor pair is set, the newest shot's speed goes to the status bar and the
+        ' speed log.
+        If DateTime.Count > 0 And FlowSenserStatisticsName1 <> "" And (FlowSenserStatisticsNumber1 <> "-" And FlowSenserStatisticsNumber2 <> "-" Or FlowSenserStatisticsNumber3 <> "-" And FlowSenserStatisticsNumber4 <> "-") Then FlowSpeedReadsr()
 
     End Sub
 
@@ -165,6 +168,7 @@ Partial Public Class Statistics
         Flowtempfilename = FlowWaveFileName(flowlistcount)
         If File.Exists(Flowtempfilename) = True Then
             FlowWaveDateRead(Flowtempfilename)
+            FlowSpeedLogSave()
         Else
             ' The message shows once until the flag is reset, since the timer would otherwise
             ' repeat it every tick.
@@ -244,16 +248,16 @@ System.IO.FileShare.ReadWrite)
         'ユニットの真数を求める。
         If FlowSensorStatisticsModelog = True Then
             If FlowSenserStatisticsNumber1 <> "-" Then
-                FlowSenserMathThreshold1 = PkPrs(FlowSenserStatisticsNumber1)(UBound(PkPrs) + 1) * (FlowSenserStatisticsThreshold1 / 100)
+                FlowSenserMathThreshold1 = PkPrs(FlowSenserStatisticsNumber1)(ShotNo.Count - 1) * (FlowSenserStatisticsThreshold1 / 100)
             End If
             If FlowSenserStatisticsNumber2 <> "-" Then
-                FlowSenserMathThreshold2 = PkPrs(FlowSenserStatisticsNumber2)(UBound(PkPrs) + 1) * (FlowSenserStatisticsThreshold2 / 100)
+                FlowSenserMathThreshold2 = PkPrs(FlowSenserStatisticsNumber2)(ShotNo.Count - 1) * (FlowSenserStatisticsThreshold2 / 100)
             End If
             If FlowSenserStatisticsNumber3 <> "-" Then
-                FlowSenserMathThreshold3 = PkPrs(FlowSenserStatisticsNumber3)(UBound(PkPrs) + 1) * (FlowSenserStatisticsThreshold3 / 100)
+                FlowSenserMathThreshold3 = PkPrs(FlowSenserStatisticsNumber3)(ShotNo.Count - 1) * (FlowSenserStatisticsThreshold3 / 100)
             End If
             If FlowSenserStatisticsNumber4 <> "-" Then
-                FlowSenserMathThreshold4 = PkPrs(FlowSenserStatisticsNumber4)(UBound(PkPrs) + 1) * (FlowSenserStatisticsThreshold4 / 100)
+                FlowSenserMathThreshold4 = PkPrs(FlowSenserStatisticsNumber4)(ShotNo.Count - 1) * (FlowSenserStatisticsThreshold4 / 100)
             End If
         End If
 

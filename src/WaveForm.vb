@@ -90,8 +90,8 @@ Public Class WaveForm
         Me.Text = My.Resources.波形
 
         '仮想ボタン非表示
-        StatisticsChartControl1.DataGridViewStatistics.Columns("MIN").Visible = False
-        StatisticsChartControl1.DataGridViewStatistics.Columns("MAX").Visible = False
+        StatisticsChartControl1.DataGridViewStatistics.Columns("Min").Visible = False
+        StatisticsChartControl1.DataGridViewStatistics.Columns("Max").Visible = False
         StatisticsChartControl1.DataGridViewStatistics.Columns("Avg").Visible = False
         StatisticsChartControl1.DataGridViewStatistics.Columns("Sigma").Visible = False
         StatisticsChartControl1.WaveButton.Visible = False
@@ -138,6 +138,7 @@ Public Class WaveForm
     End Sub
 
     Public Sub ReadWaveForm(filename As String)
+        FlowParameterWaveSetting()
         ' ReadWrite sharing lets a file be opened while another process still has it open for
         ' writing.
         Dim fs As New System.IO.FileStream(filename, _
@@ -152,6 +153,8 @@ Public Class WaveForm
         FlowThreshold2_Flag = False
         FlowThreshold3_Flag = False
         FlowThreshold4_Flag = False
+        FlowSensorPeak1 = 0
+        FlowSensorPeak2 = 0
 
         ' Rows must end in CR LF; header(1) is the period row, header(2) the channel titles, and
         ' data starts at index 4.
@@ -241,6 +244,8 @@ Public Class WaveForm
         'データ読み込み部
         For row As Integer = startsamplingtime To header.Length - 1
             chdata = Split(header(row), ",")
+            ' The time column goes to o(0), which the percent-mode search reads as the time.
+            o(0).Add(chdata(0))
 
             For ch = 1 To chdata.Length - 2
                 If row = startsamplingtime Then
@@ -322,7 +327,7 @@ Public Class WaveForm
 
                 ' The sensor number string is converted to the column index; LBound(o) is 0, so
                 ' this reads sample i. Sensors 3 and 4 use noise range 2.
-                If FlowSenserNumber1 <> "-" And o(FlowSenserNumber1)(LBound(o) + i) >= FlowSenserWaveMathThreshold1 And FlowThreshold1_Flag = False And FlowSensorNoiseRange1 < o(0)(LBound(o) + i) Then
+                If FlowSenserNumber1 <> "-" AndAlso o(FlowSenserNumber1)(LBound(o) + i) >= FlowSenserWaveMathThreshold1 And FlowThreshold1_Flag = False And FlowSensorNoiseRange1 < o(0)(LBound(o) + i) Then
 
                     FlowThresholdTime1 = o(0)(LBound(o) + i)
                     FlowThreshold1_Flag = True
