@@ -292,7 +292,7 @@ Partial Class ProcessChartControl
         Me.DataGridViewStatistics.Margin = New System.Windows.Forms.Padding(5, 4, 5, 4)
         Me.DataGridViewStatistics.Name = "DataGridViewStatistics"
         Me.DataGridViewStatistics.RowHeadersWidth = 18
-        Me.DataGridViewStatistics.RowTemplate.Height = 18
+        Me.DataGridViewStatistics.RowTemplate.Height = 19
         Me.DataGridViewStatistics.Size = New System.Drawing.Size(482, 381)
         Me.DataGridViewStatistics.TabIndex = 3
         '

@@ -188,8 +188,9 @@ Partial Public Class Statistics
         FlowLayoutPanel1.Controls("StatisticsChartControl" + 10.ToString()).Visible = My.Settings.CheckBox10
         FlowLayoutPanel1.Controls("StatisticsChartControl" + 11.ToString()).Visible = My.Settings.CheckBox11
         FlowLayoutPanel1.Controls("StatisticsChartControl" + 12.ToString()).Visible = My.Settings.CheckBox12
-        ' Only the column count is restored here. Layout happens on the next Resize.
+        ' The saved column count is restored and laid out at once.
         FormColumns = My.Settings.FormColumn
+        StatisticsForm_Resize()
         FlowParameterSetting()
 
     End Sub

@@ -685,6 +685,17 @@ Public Class StatisticsChartControl
 
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGridView raises no RowHeaderMouseClick, so a click on a row header is handed on
+    ''' from MouseClick (where both are raised, the handler just runs twice to the same end).
+    ''' </summary>
+    Private Sub DataGridViewStatistics_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridViewStatistics.MouseClick
+        Dim hit = DataGridViewStatistics.HitTest(e.X, e.Y)
+        If hit.Type = DataGridViewHitTestType.RowHeader Then
+            DataGridViewStatistics_RowHeaderMouseClick(sender, New DataGridViewCellMouseEventArgs(-1, hit.RowIndex, e.X, e.Y, e))
+        End If
+    End Sub
+
     Private Sub DataGridViewStatistics_RowHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridViewStatistics.RowHeaderMouseClick
 
         StaticsCHMaxcounrlog = Statistics.CH_MaxcountLog
