@@ -146,8 +146,8 @@ Public Class ProcessForm
         Console.Write(e.KeyValue)
 
         ' KeyPreview is on, so these keys reach the form before the focused control, and
-        ' SuppressKeyPress stops that control from also handling them. ProcessLastSelection is set
-        ' by the first cursor change, and the Down and Up paths use it without a file check.
+        ' SuppressKeyPress stops that control from also handling them. ProcessLastSelection starts
+        ' as the top chart (Load) and follows each cursor change.
         Select Case e.KeyValue
             Case Keys.Left  'カーソル位置移動
                 Button1_Click(ProcessLastSelection, e)
@@ -180,6 +180,7 @@ Public Class ProcessForm
 
         Label11.Text = My.Resources.String103 '文字割り当て
         FirstTrendCount = False '印表示化判定
+        ProcessLastSelection = StatisticsChartControl2 ' the top chart is selected until a cursor is chosen, so the arrow keys have one
         ' 表示の言語設定
 
 
@@ -324,6 +325,7 @@ Public Class ProcessForm
     End Sub
     'プロセスのチャートとテーブルをセット
     Public Sub ProcessTableUpdate()
+        Statistics.ModuleNumber = ModuleNumber ' the tables size themselves by Statistics.ModuleNumber, as in the waveform window
         StatisticsChartControl2.TableUpdateDBL(ProcessIntegDat)
         StatisticsChartControl1.TableUpdateDBL(ProcessPkPrs)
     End Sub
@@ -352,6 +354,7 @@ Public Class ProcessForm
 
         SettingFileRead() 'セッティングファイルへ参照して呼び出す
         ProcessSettingProgresbarUpdata()
+        Timer1.Enabled = Not ProcessFormVisible ' measurement mode goes on after the update
 
     End Sub
     '*************************************
@@ -629,11 +632,6 @@ Public Class ProcessForm
             .SetDateTime(ProcessDateTime)
             .SetChartData(ProcessIntegDat)
         End With
-        For j As Integer = ProcessLineCount To 0 Step -1
-            StatisticsChartControl2.Chart1.Series("Series" & j).Points.Clear()
-            StatisticsChartControl1.Chart1.Series("Series" & j).Points.Clear()
-
-        Next
         'プロセスチャート2でNG円で囲う
         If ProcessLineCount > ProcessLineUpdateCount Then
 
@@ -851,7 +849,7 @@ Public Class ProcessForm
         If SettingFileName = "" Then
             ProcessOFD.InitialDirectory = Environment.GetEnvironmentVariable("USERPROFILE") & "\MMS_DATA" 'ユーザープロファイルから読み込み
         Else
-            ProcessOFD.InitialDirectory = System.IO.Path.GetFullPath(FileName)
+            ProcessOFD.InitialDirectory = System.IO.Path.GetFullPath(SettingFileName)
         End If
         ProcessOFD.Filter = My.Resources.String100
         ProcessOFD.FilterIndex = 1
@@ -1361,6 +1359,7 @@ Public Class ProcessForm
             Cursor = Cursors.Default ' マウスカーソルをarrowに
             ProcessON = True 'プロセスがONになった事を知らせる
             Me.Text = My.Resources.MMS統計データ & " " & IO.Path.GetFileNameWithoutExtension(FileName) 'フォーム名更新
+            Timer1.Enabled = Not ProcessFormVisible ' a measuring statistics window hands on its measurement mode (Load)
 
 
         End If

@@ -1,0 +1,250 @@
+Imports System.Collections
+Imports System.Reflection
+Imports TV = TrendViewerForMPS08B
+
+''' <summary>
+''' The process view: a log handed over from the statistics window with its settings XML, measurement
+''' mode following the growing log, the way back, the arrow keys, and the unplaced ProcessChartControl.
+''' </summary>
+Public Class ProcessTests
+
+    Private Const Channels As Integer = 2
+    Private Shared ReadOnly FirstShot As New Date(2024, 1, 15, 8, 0, 0)
+
+    ' Shots are a minute apart. Integral cells hold 100 + 10 × shot + channel, peak cells 200 + 10 × shot + channel.
+    Private Shared Function Shot(number As Integer, judge As String, Optional channels As Integer = ProcessTests.Channels) As String
+        Return LogLine(FirstShot.AddMinutes(number - 1), 60, number, judge, channels,
+                       Function(t, ch) (t + 1) * 100 + 10 * number + ch)
+    End Function
+
+    ''' <summary>
+    ''' Writes root\MMS_DATA\LINE1\20240115\LINE1_240115.csv with the given verdicts and the
+    ''' settings file the process view pairs with it, root\Settings\LINE1.xml (30 s cycle, 10 planned).
+    ''' </summary>
+    Private Shared Function MakeLog(root As String, ParamArray judges As String()) As String
+        Return MakeLog(root, Channels, judges)
+    End Function
+
+    Private Shared Function MakeLog(root As String, channels As Integer, judges As String()) As String
+        Dim folder = Path.Combine(root, "MMS_DATA", "LINE1", "20240115")
+        Directory.CreateDirectory(folder)
+        Dim log = Path.Combine(folder, "LINE1_240115.csv")
+        File.WriteAllLines(log, {LogHeader(channels)}.Concat(judges.Select(Function(j, i) Shot(i + 1, j, channels))))
+        Directory.CreateDirectory(Path.Combine(root, "Settings"))
+        File.WriteAllLines(Path.Combine(root, "Settings", "LINE1.xml"), {
+            "<?xml version=""1.0"" encoding=""utf-8""?>",
+            "<setting>",
+            "  <measuringTime>30000</measuringTime>",
+            "  <product_schedule_count>10</product_schedule_count>",
+            "</setting>"})
+        Return log
+    End Function
+
+    ''' <summary>Loads the log into a new statistics window and switches to the process view from its menu.</summary>
+    Private Shared Function OpenProcessView(log As String, Optional measuring As Boolean = False) As TV.ProcessForm
+        Dim statistics = ShowNewStatistics()
+        LoadLog(statistics, log)
+        If measuring Then statistics.計測ToolStripMenuItem.PerformClick()
+        statistics.プロセスToolStripMenuItem.PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of TV.ProcessForm)().Single()
+    End Function
+
+    Private Shared Sub CloseAll(root As String)
+        For Each form In Application.OpenForms.OfType(Of Form)().ToList()
+            form.Close()
+        Next
+        Forms.ProcessForm = Nothing
+        Forms.Statistics = Nothing
+        Directory.Delete(root, True)
+    End Sub
+
+    Private Shared Function Values(chart As TV.StatisticsChartControl, series As Integer) As Double()
+        Return chart.Chart1.Series("Series" & series).Points.Select(Function(p) p.YValues(0)).ToArray()
+    End Function
+
+    ''' <summary>Pumps messages (the 500 ms measurement timer among them) until done holds or 10 s pass.</summary>
+    Private Shared Sub PumpUntil(done As Func(Of Boolean))
+        Dim watch = Stopwatch.StartNew()
+        While Not done() AndAlso watch.ElapsedMilliseconds < 10000
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    Private Shared Sub PressKey(form As Form, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {New KeyEventArgs(key)})
+    End Sub
+
+    <Fact>
+    Public Sub ProcessViewDrawsTheHandedLogAndItsSettings()
+        Dim root = NewFolder()
+        Try
+            Dim view = OpenProcessView(MakeLog(root, "OK", "OK", "NG", "OK"))
+
+            Assert.Equal({111.0, 121, 131, 141}, Values(view.StatisticsChartControl2, 1))
+            Assert.Equal({212.0, 222, 232, 242}, Values(view.StatisticsChartControl1, 2))
+            Assert.Equal(Color.Crimson, view.StatisticsChartControl2.Chart1.Series("Series1").Points(2).MarkerColor)
+            Assert.Equal(TV.My.Resources.設定ファイル & ":LINE1", view.SettingFileNameLabel.Text)
+            Assert.Equal(TV.My.Resources.String101 & "10", view.ProductionCountLabel.Text)
+            Assert.Equal(TV.My.Resources.String102 & "30", view.CycleTimeLabel.Text)
+            ' Progress 3 OK of 10 planned; operating 30 s × 5 lines over 180 s; defects 1 of 4;
+            ' completion 30 s × 7 missing / 0.75 = 280 s, 0 h and 5 min.
+            Assert.Equal({30.0, 70}, view.Chart2.Series(0).Points.Select(Function(p) p.YValues(0)))
+            Assert.Equal({83.0, 17}, view.Chart3.Series(0).Points.Select(Function(p) p.YValues(0)))
+            Assert.Equal({25.0, 75}, view.Chart4.Series(0).Points.Select(Function(p) p.YValues(0)))
+            Assert.Equal({"30%", "83%", "25%"}, {view.Label5.Text, view.Label8.Text, view.Label10.Text})
+            Assert.Equal(TV.My.Resources.String103 & "0" & TV.My.Resources.String104 & "5" & TV.My.Resources.String105, view.Label11.Text)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProcessViewTablesEveryChannelOfAWideLog()
+        Dim root = NewFolder()
+        Try
+            Dim view = OpenProcessView(MakeLog(root, 9, {"OK", "OK"}))
+
+            Assert.Equal(16, view.StatisticsChartControl2.DataGridViewStatistics.Rows.Count)
+            Assert.Equal(224.0, view.StatisticsChartControl1.DataGridViewStatistics.Rows(8).Cells(2).Value) ' peak 200 + 10 × shot + 9, shots 1 and 2
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MeasurementTickAppendsNewShotsAndAlertsWhileTheNewestIsNG()
+        Dim root = NewFolder()
+        Try
+            Dim log = MakeLog(root, "OK", "OK", "NG", "OK")
+            Dim view = OpenProcessView(log)
+            view.計測ToolStripMenuItem.PerformClick()
+
+            File.AppendAllLines(log, {Shot(5, "OK"), Shot(6, "NG")})
+            PumpUntil(Function() view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count >= 6)
+
+            Assert.Equal({111.0, 121, 131, 141, 151, 161}, Values(view.StatisticsChartControl2, 1))
+            Assert.Equal({212.0, 222, 232, 242, 252, 262}, Values(view.StatisticsChartControl1, 2))
+            Assert.Equal(Color.Crimson, view.StatisticsChartControl1.Chart1.Series("Series2").Points(5).MarkerColor)
+            Assert.Equal(Color.Coral, view.BackColor)
+            Assert.Equal({"40%", "70%", (33.3).ToString() & "%"}, {view.Label5.Text, view.Label8.Text, view.Label10.Text})
+
+            File.AppendAllLines(log, {Shot(7, "OK")})
+            PumpUntil(Function() view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count >= 7)
+
+            Assert.Equal(7, view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count)
+            Assert.Equal(Color.LightGray, view.BackColor)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MeasuringStatisticsWindowHandsAFollowingProcessView()
+        Dim root = NewFolder()
+        Try
+            Dim log = MakeLog(root, "OK", "OK")
+            Dim view = OpenProcessView(log, measuring:=True)
+
+            File.AppendAllLines(log, {Shot(3, "NG")})
+            PumpUntil(Function() view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count >= 3)
+
+            Assert.Equal({111.0, 121, 131}, Values(view.StatisticsChartControl2, 1))
+            Assert.Equal(Color.Coral, view.BackColor)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ArrowKeysMoveBothCursorsAndShowTheShot()
+        Dim root = NewFolder()
+        Try
+            Dim view = OpenProcessView(MakeLog(root, "OK", "OK", "NG", "OK"))
+
+            PressKey(view, Keys.Right)
+            PressKey(view, Keys.Right)
+            PressKey(view, Keys.Left)
+
+            Assert.Equal(2, view.StatisticsChartControl1.CursorPositon)
+            Assert.Equal(2, view.StatisticsChartControl2.CursorPositon)
+            Assert.Equal("2", view.ToolStripStatusLabel4.Text)
+            Assert.Equal(CStr(FirstShot.AddMinutes(1)), view.ToolStripStatusLabel3.Text)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NormalViewSwitchReopensTheLogInStatistics()
+        Dim root = NewFolder()
+        Try
+            Dim log = MakeLog(root, "OK", "NG", "OK")
+            Dim view = OpenProcessView(log)
+
+            view.通常画面切替ToolStripMenuItem.PerformClick()
+            Application.DoEvents()
+
+            Assert.True(view.IsDisposed)
+            Dim statistics = Forms.Statistics
+            Assert.True(statistics.Visible)
+            Assert.Equal(log, statistics.StatisticsOpenFileName)
+            Assert.Equal(3, statistics.StatisticsChartControl1.Chart1.Series("Series1").Points.Count)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ProcessChartControlTablesChannelsAndStepsItsCursor()
+        Forms.Statistics = Nothing ' a fresh default instance: ModuleNumber 1, eight rows
+        Dim host As New Form
+        Dim control As New TV.ProcessChartControl
+        host.Controls.Add(control)
+        Try
+            host.Show()
+            Application.DoEvents()
+            Dim data(34) As ArrayList
+            For ch = 0 To 34
+                data(ch) = New ArrayList
+            Next
+            data(1).AddRange({10.0, 10, 10, 40, 10})
+            data(2).AddRange({1.0, 2, 3, 4, 5})
+            For ch = 1 To 2
+                For Each v As Double In data(ch)
+                    control.Chart1.Series("Series" & ch).Points.Add(v)
+                Next
+            Next
+            control.Filename = Path.Combine(Path.GetTempPath(), "LINE1_240115.csv")
+            control.SetShotNo(New ArrayList From {1, 2, 3, 4, 5})
+            control.SetDateTime(New ArrayList(Enumerable.Range(0, 5).Select(Function(i) FirstShot.AddMinutes(i)).ToArray()))
+            control.IntervalX = 1
+
+            control.TableUpdateDBL(data)
+
+            Dim grid = control.DataGridViewStatistics
+            Assert.Equal(8, grid.Rows.Count)
+            Assert.Equal({True, 1, 16.0, 40.0, 10.0, 12.0}, Enumerable.Range(0, 6).Select(Function(c) grid.Rows(0).Cells(c).Value))
+            Assert.Equal(control.Chart1.Series("Series2").Color, grid.Rows(1).Cells(1).Style.BackColor)
+
+            control.CursorPositon = 2
+            Assert.Equal(2.0, control.Value(2))
+            control.CursorPositon = 99
+            Assert.Equal(5, control.CursorPositon)
+            control.CursorPositon = 1
+
+            ' A row header click makes channel 1 the current series with its mean and sigma, and
+            ' NextValue jumps to the first later shot outside them.
+            GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid,
+                {New DataGridViewCellMouseEventArgs(-1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+            control.NextValue(control.Standard, control.Tolerance)
+            Assert.Equal(4, control.CursorPositon)
+            Assert.Equal(40.0, control.Value(1))
+        Finally
+            host.Close()
+            Forms.Statistics = Nothing
+        End Try
+    End Sub
+
+End Class
