@@ -90,14 +90,12 @@ Partial Class Dialog1
         '
         'ChartCheckBoxes: グラフ1～12 の表示チェック (My.Settings.CheckBox1～12)
         '
-        Dim titles As String() = ChartTitles()
         For i As Integer = 0 To 11
             Me.ChartCheckBoxes(i) = New System.Windows.Forms.CheckBox()
             Me.ChartCheckBoxes(i).AutoSize = True
             Me.ChartCheckBoxes(i).Location = New System.Drawing.Point(12, 22 + i * 26)
             Me.ChartCheckBoxes(i).Name = "CheckBox" & (i + 1)
             Me.ChartCheckBoxes(i).TabIndex = i
-            Me.ChartCheckBoxes(i).Text = titles(i)
             Me.GroupBox1.Controls.Add(Me.ChartCheckBoxes(i))
         Next
         '
