@@ -138,7 +138,7 @@ Public Class WaveForm
     End Sub
 
     Public Sub ReadWaveForm(filename As String)
-        FlowParameterWaveSetting()
+        If File.Exists(Dialog1.Flowinifile) Then FlowParameterWaveSetting() ' the sensors set in 設定, as the statistics window reads them
         ' ReadWrite sharing lets a file be opened while another process still has it open for
         ' writing.
         Dim fs As New System.IO.FileStream(filename, _
