@@ -71,6 +71,11 @@ Public Class Dialog1
     Private Shared Sub SetNumber(ByVal box As NumericUpDown, ByVal text As String)
         Dim value As Double
         Double.TryParse(text, value)
+        SetNumber(box, value)
+    End Sub
+
+    ''' <summary>値を欄の範囲に収めて表示する (3 つのダイアログで共用)。</summary>
+    Friend Shared Sub SetNumber(ByVal box As NumericUpDown, ByVal value As Double)
         box.Value = Math.Min(Math.Max(CDec(value), box.Minimum), box.Maximum)
     End Sub
 

@@ -16,17 +16,13 @@ Public Class MarkerLineSettings
     Friend Sub Prepare(ByVal owner As IWin32Window)
         OwnerWindow = owner
         For i As Integer = 0 To 11
-            SetNumber(UpperNumericUpDowns(i), My.Settings("memoryupline" & (i + 1)))
-            SetNumber(LowerNumericUpDowns(i), My.Settings("memorydownline" & (i + 1)))
+            Dialog1.SetNumber(UpperNumericUpDowns(i), My.Settings("memoryupline" & (i + 1)))
+            Dialog1.SetNumber(LowerNumericUpDowns(i), My.Settings("memorydownline" & (i + 1)))
         Next
-        SetNumber(LineWidthNumericUpDown, My.Settings.memorylinewidth)
+        Dialog1.SetNumber(LineWidthNumericUpDown, My.Settings.memorylinewidth)
         ' 色は 1 赤, 2 青, 3 黒
         UpperColorComboBox.SelectedIndex = If(My.Settings.memorylinecolor1 >= 1 AndAlso My.Settings.memorylinecolor1 <= 3, My.Settings.memorylinecolor1 - 1, -1)
         LowerColorComboBox.SelectedIndex = If(My.Settings.memorylinecolor2 >= 1 AndAlso My.Settings.memorylinecolor2 <= 3, My.Settings.memorylinecolor2 - 1, -1)
-    End Sub
-
-    Private Shared Sub SetNumber(ByVal box As NumericUpDown, ByVal value As Double)
-        box.Value = Math.Min(Math.Max(CDec(value), box.Minimum), box.Maximum)
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

@@ -29,16 +29,12 @@ Public Class StatisticsChartControlDialog
         With target.ChartAreas(0)
             YAutoCheckBox.Checked = Double.IsNaN(.AxisY.Minimum) OrElse Double.IsNaN(.AxisY.Maximum)
             If Not YAutoCheckBox.Checked Then
-                SetNumber(YMinimumNumericUpDown, .AxisY.Minimum)
-                SetNumber(YMaximumNumericUpDown, .AxisY.Maximum)
+                Dialog1.SetNumber(YMinimumNumericUpDown, .AxisY.Minimum)
+                Dialog1.SetNumber(YMaximumNumericUpDown, .AxisY.Maximum)
             End If
             XAutoCheckBox.Checked = Double.IsNaN(.AxisX.ScaleView.Size)
-            If Not XAutoCheckBox.Checked Then SetNumber(XSizeNumericUpDown, .AxisX.ScaleView.Size)
+            If Not XAutoCheckBox.Checked Then Dialog1.SetNumber(XSizeNumericUpDown, .AxisX.ScaleView.Size)
         End With
-    End Sub
-
-    Private Shared Sub SetNumber(ByVal box As NumericUpDown, ByVal value As Double)
-        box.Value = Math.Min(Math.Max(CDec(value), box.Minimum), box.Maximum)
     End Sub
 
     Private Sub AutoCheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YAutoCheckBox.CheckedChanged, XAutoCheckBox.CheckedChanged
