@@ -155,13 +155,4 @@ Public Class FlowSpeedTests
         IO.File.WriteAllText(file, String.Join(vbCrLf, {"WAVE", "Period,250,", "Time,CH1,CH2,", "s,MPa,MPa,"}.Concat(rows)) & vbCrLf)
     End Sub
 
-    ''' <summary>Pumps messages, so the form's timer ticks, until done or the time limit.</summary>
-    Private Shared Sub PumpUntil(done As Func(Of Boolean), seconds As Double)
-        Dim limit = Date.Now.AddSeconds(seconds)
-        While Not done() AndAlso Date.Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
 End Class

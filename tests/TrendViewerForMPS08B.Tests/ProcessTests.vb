@@ -63,19 +63,6 @@ Public Class ProcessTests
         Return chart.Chart1.Series("Series" & series).Points.Select(Function(p) p.YValues(0)).ToArray()
     End Function
 
-    ''' <summary>Pumps messages (the 500 ms measurement timer among them) until done holds or 10 s pass.</summary>
-    Private Shared Sub PumpUntil(done As Func(Of Boolean))
-        Dim watch = Stopwatch.StartNew()
-        While Not done() AndAlso watch.ElapsedMilliseconds < 10000
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
-    Private Shared Sub PressKey(form As Form, key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {New KeyEventArgs(key)})
-    End Sub
-
     <Fact>
     Public Sub ProcessViewDrawsTheHandedLogAndItsSettings()
         Dim root = NewFolder()

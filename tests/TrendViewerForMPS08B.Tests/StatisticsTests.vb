@@ -45,16 +45,6 @@ Public Class StatisticsTests
         Return s.Points.Select(Function(p) p.YValues(0)).ToArray()
     End Function
 
-    ''' <summary>Runs the program's message loop until the condition holds or the time is up.</summary>
-    Private Shared Function PumpUntil(condition As Func(Of Boolean), seconds As Double) As Boolean
-        Dim watch = Stopwatch.StartNew()
-        While Not condition() AndAlso watch.Elapsed.TotalSeconds < seconds
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return condition()
-    End Function
-
     ''' <summary>
     ''' Runs an action and answers each message box it shows with its default button (Yes, or OK), as
     ''' a user pressing Enter would; returns how many there were.
@@ -80,11 +70,6 @@ Public Class StatisticsTests
     ''' <summary>Hands a control the input event the window system would (mouse and keys have no public path).</summary>
     Private Shared Sub Input(target As Control, handler As String, e As EventArgs)
         target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
-    End Sub
-
-    Private Shared Sub Key(form As Statistics, keyCode As Keys)
-        Input(form, "OnKeyDown", New KeyEventArgs(keyCode))
-        Application.DoEvents()
     End Sub
 
     ''' <summary>A point in a chart's plot, at fractions of its width and height, from the chart area's layout.</summary>
@@ -271,17 +256,17 @@ Public Class StatisticsTests
             Dim clicked = CInt(third.Chart1.ChartAreas(0).CursorX.Position)
             Assert.InRange(clicked, 1, 4)
             expectShot(clicked)
-            Key(form, Keys.Right)
+            PressKey(form, Keys.Right)
             expectShot(clicked + 1)
-            Key(form, Keys.Left)
+            PressKey(form, Keys.Left)
             expectShot(clicked)
 
             ' Channel 1's row: average 12 ± σ 9.8 over its offsets 0, 10, 10, 10, 30.
             Dim row = third.DataGridViewStatistics.GetRowDisplayRectangle(0, False)
             Input(third.DataGridViewStatistics, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, row.Y + row.Height \ 2, 0))
-            Key(form, Keys.Up)
+            PressKey(form, Keys.Up)
             expectShot(5)
-            Key(form, Keys.Down)
+            PressKey(form, Keys.Down)
             expectShot(1)
         Finally
             form.Close()

@@ -53,6 +53,23 @@ Friend Module TestSupport
         Return String.Join(",", cells)
     End Function
 
+    ''' <summary>Runs the program's message loop (its timers among them) until the condition holds or the time is up.</summary>
+    Friend Function PumpUntil(condition As Func(Of Boolean), Optional seconds As Double = 10) As Boolean
+        Dim watch = Stopwatch.StartNew()
+        While Not condition() AndAlso watch.Elapsed.TotalSeconds < seconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return condition()
+    End Function
+
+    ''' <summary>A key-down message to the window, as the window system hands it on (SendKeys reaches nothing under Xvfb).</summary>
+    Friend Sub PressKey(window As Form, key As Keys)
+        Dim keyDown = Message.Create(window.Handle, &H100, New IntPtr(key), IntPtr.Zero) ' WM_KEYDOWN
+        window.WindowTarget.OnMessage(keyDown)
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Loads a log into Statistics the way the process view hands one back.</summary>
     Friend Sub LoadLog(form As Global.TrendViewerForMPS08B.Statistics, file As String)
         form.StatisticsOpenFileName = file

@@ -122,11 +122,4 @@ Public Class WaveFormTests
         Next
     End Sub
 
-    ''' <summary>A key-down message to the window, as the window system hands it on (SendKeys reaches nothing under Xvfb).</summary>
-    Private Shared Sub PressKey(window As WaveForm, key As Keys)
-        Dim keyDown = Message.Create(window.Handle, &H100, New IntPtr(key), IntPtr.Zero) ' WM_KEYDOWN
-        window.WindowTarget.OnMessage(keyDown)
-        Application.DoEvents()
-    End Sub
-
 End Class
