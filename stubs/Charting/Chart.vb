@@ -802,8 +802,21 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Return Nothing
         End Function
 
+        ''' <summary>
+        ''' The arrow keys are the chart's own input once a click has focused it (OnMouseDown), so they
+        ''' reach the window's KeyDown (KeyPreview) instead of moving the focus to another control.
+        ''' </summary>
+        Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
+            Select Case keyData
+                Case Keys.Left, Keys.Right, Keys.Up, Keys.Down
+                    Return True
+            End Select
+            Return MyBase.IsInputKey(keyData)
+        End Function
+
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             MyBase.OnMouseDown(e)
+            Focus() ' Mono focuses no control that its window already holds as active, e.g. after a file dialog
             _pressArea = Nothing
             _thumbAxis = Nothing
             _dragging = False

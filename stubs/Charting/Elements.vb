@@ -202,10 +202,8 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     ''' <summary>
     ''' A rectangle in percent of its container (the chart, or for InnerPlotPosition the chart area).
-    ''' ProcessChartControl declares a variable As Position and assigns ChartArea.Position to it, so
-    ''' ElementPosition derives from this.
     ''' </summary>
-    Public Class Position
+    Public Class ElementPosition
         ''' <summary>True: the chart lays the element out itself and X, Y, Width and Height are ignored.</summary>
         Public Property Auto As Boolean = True
 
@@ -224,10 +222,6 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
                                   container.Width * Width / 100.0F,
                                   container.Height * Height / 100.0F)
         End Function
-    End Class
-
-    Public Class ElementPosition
-        Inherits Position
 
         Public Sub New()
         End Sub

@@ -30,6 +30,9 @@ Namespace Global.Microsoft.VisualBasic.PowerPacks.Printing
         Private _Page As Bitmap
 
         Public Sub Print(ByVal printForm As Form, ByVal printFormOption As PrintOption)
+            ' The menu that chose 印刷 has just closed: let it go and the window repaint before the copy.
+            Application.DoEvents()
+            printForm.Refresh()
             Dim size As Size = printForm.ClientSize
             _Page = New Bitmap(Math.Max(1, size.Width), Math.Max(1, size.Height))
             Using g As Graphics = Graphics.FromImage(_Page)
