@@ -293,6 +293,14 @@ Public Class StatisticsChartControl
 
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGridView raises no CurrentCellDirtyStateChanged for a check box click, so the click
+    ''' itself commits the box there (where the edit is already committed, this changes nothing).
+    ''' </summary>
+    Private Sub DataGridViewStatistics_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewStatistics.CellContentClick
+        If e.ColumnIndex = 0 Then DataGridViewStatistics.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
 
 #Region "ファイル名（ワイルドカード使用不可）"
 
@@ -725,13 +733,13 @@ Public Class StatisticsChartControl
 
     ''' <summary>
     ''' Moves the cursor to the first later point where |d - Value| &gt; Value2. With Value 100 and
-    ''' Value2 5, a point at 106 matches and 104 does not. Scanning starts at index
-    ''' FCursor.Position, which is the point after the cursor. If nothing matches, the cursor stays
-    ''' where it is.
+    ''' Value2 5, a point at 106 matches and 104 does not. Scanning starts at index CursorPositon,
+    ''' which is the point after the cursor (the first point while no cursor is placed). If nothing
+    ''' matches, the cursor stays where it is.
     ''' </summary>
     Public Sub NextValue(ByVal Value As Double, Value2 As Double)
         If Filename <> "" And CurrentSeries IsNot Nothing Then
-            For i As Integer = FCursor.Position To LogShotNo.Count - 1
+            For i As Integer = CursorPositon To LogShotNo.Count - 1
                 Dim d As Double = CurrentSeries.points(i).yvalues(0)
 
                 If Math.Abs(d - Value) > Value2 Then
@@ -748,8 +756,8 @@ Public Class StatisticsChartControl
 
     Public Sub PreviousValue(ByVal Value As Double, Value2 As Double)
         If Filename <> "" And CurrentSeries IsNot Nothing Then
-            ' Index Position-2 is the point just before the one under the cursor.
-            For i As Integer = FCursor.Position - 2 To 0 Step -1
+            ' Index CursorPositon-2 is the point just before the one under the cursor.
+            For i As Integer = CursorPositon - 2 To 0 Step -1
                 Dim d As Double = CurrentSeries.points(i).yvalues(0)
                 If Math.Abs(d - Value) > Value2 Then
                     CursorPositon = i + 1
