@@ -225,6 +225,8 @@ System.IO.FileShare.ReadWrite)
         FlowThreshold2_Flag = False
         FlowThreshold3_Flag = False
         FlowThreshold4_Flag = False
+        FlowSpeed = 0 ' each file's speeds start from 0
+        FlowSpeed2 = 0
 
         Dim tempstr As String = SR.ReadToEnd() '読み込み
         ' Lines are split on CR+LF only.
@@ -323,9 +325,6 @@ System.IO.FileShare.ReadWrite)
                     ElseIf ReadCHtitle = FlowSenserStatisticsNumber2 And Flowchdata(Ynum) >= FlowSenserMathThreshold2 And FlowThreshold2_Flag = False Then
                         FlowThresholdTime2 = Flowchdata(0)
                         FlowThreshold2_Flag = True
-                        ' Leaves the rest of this row, so columns after this one in the same row
-                        ' are not checked for sensors 3 and 4.
-                        Exit For
                     End If
 
                 End If
@@ -336,7 +335,6 @@ System.IO.FileShare.ReadWrite)
                     ElseIf ReadCHtitle = FlowSenserStatisticsNumber4 And Flowchdata(Ynum) >= FlowSenserMathThreshold4 And FlowThreshold4_Flag = False Then
                         FlowThresholdTime4 = Flowchdata(0)
                         FlowThreshold4_Flag = True
-                        Exit For
                     End If
                 End If
 
@@ -349,8 +347,7 @@ System.IO.FileShare.ReadWrite)
         ' Speed is sensor distance divided by the time between the two first crossings. For
         ' example, distance 100 with t1 = 2.0 and t2 = 2.5 gives 100 / 0.5 = 200. If sensor 2
         ' crossed first, the result is negative. Equal times give Infinity rather than an
-        ' exception. If either flag stays False, FlowSpeed keeps the value from an earlier file
-        ' and that value is still shown below.
+        ' exception. If either flag stays False, that pair's speed stays 0 for this file.
         If FlowThreshold1_Flag = True And FlowThreshold2_Flag = True Then
             FlowΔtime = FlowThresholdTime2 - FlowThresholdTime1
             FlowSpeed = FlowSenserStatisticsDistance / FlowΔtime

@@ -155,6 +155,10 @@ Public Class WaveForm
         FlowThreshold4_Flag = False
         FlowSensorPeak1 = 0
         FlowSensorPeak2 = 0
+        FlowSensorPeak3 = 0
+        FlowSensorPeak4 = 0
+        波形流速結果1.Text = "" ' a pair that does not cross in this file shows no speed
+        波形流速結果2.Text = ""
 
         ' Rows must end in CR LF; header(1) is the period row, header(2) the channel titles, and
         ' data starts at index 4.
@@ -283,6 +287,23 @@ Public Class WaveForm
                         End If
                     End If
 
+                End If
+                If (FlowSenserNumber3 <> "-" And FlowSenserNumber4 <> "-") And FlowSensorNoiseRange2 < chdata(0) Then
+                    If WaveReadCHtitle = FlowSenserNumber3 And chdata(ch) >= FlowSenserWaveThreshold3 And FlowThreshold3_Flag = False And FlowSensorWaveModelog = False Then
+                        FlowThresholdTime3 = chdata(0)
+                        FlowThreshold3_Flag = True
+                    ElseIf WaveReadCHtitle = FlowSenserNumber4 And chdata(ch) >= FlowSenserWaveThreshold4 And FlowThreshold4_Flag = False And FlowSensorWaveModelog = False Then
+                        FlowThresholdTime4 = chdata(0)
+                        FlowThreshold4_Flag = True
+                    ElseIf WaveReadCHtitle = FlowSenserNumber3 And FlowThreshold3_Flag = False And FlowSensorWaveModelog = True Then
+                        If FlowSensorPeak3 < chdata(ch) Then
+                            FlowSensorPeak3 = chdata(ch)
+                        End If
+                    ElseIf WaveReadCHtitle = FlowSenserNumber4 And FlowThreshold4_Flag = False And FlowSensorWaveModelog = True Then
+                        If FlowSensorPeak4 < chdata(ch) Then
+                            FlowSensorPeak4 = chdata(ch)
+                        End If
+                    End If
                 End If
 
             Next
