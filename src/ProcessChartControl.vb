@@ -500,6 +500,17 @@ Public Class ProcessChartControl
         frm.ShowDialog(Me)
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGridView raises no RowHeaderMouseClick, so a click on a row header is handed on
+    ''' from MouseClick, as in StatisticsChartControl.
+    ''' </summary>
+    Private Sub DataGridViewStatistics_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridViewStatistics.MouseClick
+        Dim hit = DataGridViewStatistics.HitTest(e.X, e.Y)
+        If hit.Type = DataGridViewHitTestType.RowHeader Then
+            DataGridViewStatistics_RowHeaderMouseClick(sender, New DataGridViewCellMouseEventArgs(-1, hit.RowIndex, e.X, e.Y, e))
+        End If
+    End Sub
+
     Private Sub DataGridViewStatistics_RowHeaderMouseClick(sender As Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridViewStatistics.RowHeaderMouseClick
 
         CurrentSeries = Chart1.Series(("Series" & (e.RowIndex + 1).ToString))
@@ -517,9 +528,9 @@ Public Class ProcessChartControl
     Public Sub NextValue(Value As Double, Value2 As Double)
         Dim i As Integer
         If Filename <> "" And CurrentSeries IsNot Nothing Then
-            ' FCursor.Position is 1-based, so as a point index it already points at the shot after
-            ' the current one.
-            For i = FCursor.Position To LogShotNo.Count - 1
+            ' CursorPositon is 1-based, so as a point index it already points at the shot after
+            ' the current one (the first shot while no cursor is placed).
+            For i = CursorPositon To LogShotNo.Count - 1
                 Dim v As Double = CurrentSeries.points(i).yvalues(0)
                 If Math.Abs(v - Value) > Value2 Then
                     CursorPositon = i + 1
@@ -535,8 +546,8 @@ Public Class ProcessChartControl
     Public Sub PreviousValue(Value As Double, Value2 As Double)
         Dim i As Integer
         If Filename <> "" And CurrentSeries IsNot Nothing Then
-            ' Position - 2 is the point index of the shot just before the current one.
-            For i = FCursor.Position - 2 To 0 Step -1
+            ' CursorPositon - 2 is the point index of the shot just before the current one.
+            For i = CursorPositon - 2 To 0 Step -1
                 Dim v As Double = CurrentSeries.points(i).yvalues(0)
                 If Math.Abs(v - Value) > Value2 Then
                     CursorPositon = i + 1

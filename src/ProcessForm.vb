@@ -313,6 +313,7 @@ Public Class ProcessForm
                 ProcessReadSr() ' ログファイルをデータモデルに読み込む(View/Modelのタイミングとしては微妙だが
                 ChartUpdate() 'チャートのUpdate
                 ChartUpdateLine()
+                If FileName = "" Then Exit Sub ' fewer than two shots: ChartUpdate has said so
 
                 ProcessSettingAnalysis() 'セッティングファイルの読み込み
                 ProcessSettingProgresbarUpdata() 'プログレスバーの更新
@@ -861,6 +862,8 @@ Public Class ProcessForm
             Console.WriteLine(ProcessOFD.FileName)
             SettingFileName = ProcessOFD.FileName
             SettingFileVisible = True
+            SettingFileLabelName = My.Resources.設定ファイル & ":" & System.IO.Path.GetFileNameWithoutExtension(SettingFileName)
+            SettingFileNameLabel.Text = SettingFileLabelName
             Me.pfs = New FileStream(SettingFileName, FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite) 'ファイル共有をして書き込みを許可
             Me.psr = New StreamReader(pfs, System.Text.Encoding.GetEncoding("Shift_JIS")) ' ストリームリーダ作成
 
@@ -911,6 +914,7 @@ Public Class ProcessForm
         SettingFileLabelName = My.Resources.設定ファイル & ":" & System.IO.Path.GetFileNameWithoutExtension(SettingFileDirectry)
         SettingFileNameLabel.Text = SettingFileLabelName
         If System.IO.File.Exists(SettingFileName) Then
+            SettingFileVisible = True ' a cancelled 更新 left it False
             Me.pfs = New FileStream(SettingFileName, FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite) 'ファイル共有をして書き込みを許可
             Me.psr = New StreamReader(pfs, System.Text.Encoding.GetEncoding("Shift_JIS")) ' ストリームリーダ作成
         Else
@@ -1353,12 +1357,13 @@ Public Class ProcessForm
             ProcessReadSr() ' ログファイルをデータモデルに読み込む(View/Modelのタイミングとしては微妙だが
             ChartUpdate() 'チャートのUpdate
             ChartUpdateLine()
+            If FileName = "" Then Exit Sub ' fewer than two shots: ChartUpdate has said so
 
             ProcessSettingAnalysis() 'セッティングファイルの読み込み
             ProcessSettingProgresbarUpdata() 'プログレスバーの更新
             Cursor = Cursors.Default ' マウスカーソルをarrowに
             ProcessON = True 'プロセスがONになった事を知らせる
-            Me.Text = My.Resources.MMS統計データ & " " & IO.Path.GetFileNameWithoutExtension(FileName) 'フォーム名更新
+            Me.Text = If(ProcessFormVisible, My.Resources.MMS統計データ, My.Resources.MMS計測データ) & " " & IO.Path.GetFileNameWithoutExtension(FileName) 'フォーム名更新
             Timer1.Enabled = Not ProcessFormVisible ' a measuring statistics window hands on its measurement mode (Load)
 
 
@@ -1527,6 +1532,7 @@ Public Class ProcessForm
         Dim culture As String = "zh-CN"
         ProcessWriteCulture(culture)
         ProcessFormWriteCulture(culture)
+        ProcessLanguageMsg()
 
     End Sub
     Public Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -31,14 +31,18 @@ Public Class ProcessTests
         Dim log = Path.Combine(folder, "LINE1_240115.csv")
         File.WriteAllLines(log, {LogHeader(channels)}.Concat(judges.Select(Function(j, i) Shot(i + 1, j, channels))))
         Directory.CreateDirectory(Path.Combine(root, "Settings"))
-        File.WriteAllLines(Path.Combine(root, "Settings", "LINE1.xml"), {
-            "<?xml version=""1.0"" encoding=""utf-8""?>",
-            "<setting>",
-            "  <measuringTime>30000</measuringTime>",
-            "  <product_schedule_count>10</product_schedule_count>",
-            "</setting>"})
+        WriteSettings(Path.Combine(root, "Settings", "LINE1.xml"), 30000, 10)
         Return log
     End Function
+
+    Private Shared Sub WriteSettings(file As String, measuringTime As Integer, count As Integer)
+        IO.File.WriteAllLines(file, {
+            "<?xml version=""1.0"" encoding=""utf-8""?>",
+            "<setting>",
+            "  <measuringTime>" & measuringTime & "</measuringTime>",
+            "  <product_schedule_count>" & count & "</product_schedule_count>",
+            "</setting>"})
+    End Sub
 
     ''' <summary>Loads the log into a new statistics window and switches to the process view from its menu.</summary>
     Private Shared Function OpenProcessView(log As String, Optional measuring As Boolean = False) As TV.ProcessForm
@@ -67,7 +71,8 @@ Public Class ProcessTests
     Public Sub ProcessViewDrawsTheHandedLogAndItsSettings()
         Dim root = NewFolder()
         Try
-            Dim view = OpenProcessView(MakeLog(root, "OK", "OK", "NG", "OK"))
+            Dim log = MakeLog(root, "OK", "OK", "NG", "OK")
+            Dim view = OpenProcessView(log)
 
             Assert.Equal({111.0, 121, 131, 141}, Values(view.StatisticsChartControl2, 1))
             Assert.Equal({212.0, 222, 232, 242}, Values(view.StatisticsChartControl1, 2))
@@ -82,6 +87,20 @@ Public Class ProcessTests
             Assert.Equal({25.0, 75}, view.Chart4.Series(0).Points.Select(Function(p) p.YValues(0)))
             Assert.Equal({"30%", "83%", "25%"}, {view.Label5.Text, view.Label8.Text, view.Label10.Text})
             Assert.Equal(TV.My.Resources.String103 & "0" & TV.My.Resources.String104 & "5" & TV.My.Resources.String105, view.Label11.Text)
+
+            ' 更新 with another settings file names it and takes its numbers; after a cancelled 更新,
+            ' the next load takes its own settings file again.
+            Dim other = Path.Combine(root, "Settings", "LINE2.xml")
+            WriteSettings(other, 60000, 20)
+            AnsweringDialogs(Sub() view.UpdateButton.PerformClick(), other)
+            Assert.Equal(TV.My.Resources.設定ファイル & ":LINE2", view.SettingFileNameLabel.Text)
+            Assert.Equal({TV.My.Resources.String101 & "20", TV.My.Resources.String102 & "60"}, {view.ProductionCountLabel.Text, view.CycleTimeLabel.Text})
+            AnsweringDialogs(Sub() view.UpdateButton.PerformClick())
+            view.ProcessStatisticsOpenFileName = log
+            view.StatisticsfileExist()
+            Assert.Equal(TV.My.Resources.設定ファイル & ":LINE1", view.SettingFileNameLabel.Text)
+            Assert.Equal(TV.My.Resources.String101 & "10", view.ProductionCountLabel.Text)
+            Assert.Equal({30.0, 70}, view.Chart2.Series(0).Points.Select(Function(p) p.YValues(0)))
         Finally
             CloseAll(root)
         End Try
@@ -133,6 +152,7 @@ Public Class ProcessTests
         Try
             Dim log = MakeLog(root, "OK", "OK")
             Dim view = OpenProcessView(log, measuring:=True)
+            Assert.Equal(TV.My.Resources.MMS計測データ & " LINE1_240115", view.Text)
 
             File.AppendAllLines(log, {Shot(3, "NG")})
             PumpUntil(Function() view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count >= 3)
@@ -158,6 +178,42 @@ Public Class ProcessTests
             Assert.Equal(2, view.StatisticsChartControl2.CursorPositon)
             Assert.Equal("2", view.ToolStripStatusLabel4.Text)
             Assert.Equal(CStr(FirstShot.AddMinutes(1)), view.ToolStripStatusLabel3.Text)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpAndDownBeforeAnyCursorStepFromTheFirstShot()
+        Dim root = NewFolder()
+        Try
+            Dim view = OpenProcessView(MakeLog(root, "OK", "OK", "NG", "OK"))
+            Dim grid = view.StatisticsChartControl2.DataGridViewStatistics
+            Dim row = grid.GetRowDisplayRectangle(0, False)
+            Input(grid, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, row.Y + row.Height \ 2, 0))
+
+            ' Channel 1's integrals 111, 121, 131, 141: average 126 ± σ 11.2. Down finds nothing
+            ' before the first shot; Up goes to the first later shot outside, 4.
+            PressKey(view, Keys.Down)
+            Assert.Equal(1, view.StatisticsChartControl2.CursorPositon)
+            PressKey(view, Keys.Up)
+            Assert.Equal(4, view.StatisticsChartControl2.CursorPositon)
+            Assert.Equal("4", view.ToolStripStatusLabel4.Text)
+        Finally
+            CloseAll(root)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ALogOfOneShotGivesTheNoDataMessageAndTheViewGoesOn()
+        Dim root = NewFolder()
+        Try
+            Dim log = MakeLog(root, "OK")
+            Dim view As New TV.ProcessForm
+            view.Show()
+            Assert.Equal(1, AnsweringDialogs(Sub() view.読込ToolStripMenuItem.PerformClick(), log))
+            Assert.False(view.IsDisposed)
+            Assert.Equal(0, view.StatisticsChartControl2.DataGridViewStatistics.Rows.Count)
         Finally
             CloseAll(root)
         End Try
@@ -223,8 +279,8 @@ Public Class ProcessTests
 
             ' A row header click makes channel 1 the current series with its mean and sigma, and
             ' NextValue jumps to the first later shot outside them.
-            GetType(DataGridView).GetMethod("OnRowHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid,
-                {New DataGridViewCellMouseEventArgs(-1, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+            Dim row = grid.GetRowDisplayRectangle(0, False)
+            Input(grid, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, row.Y + row.Height \ 2, 0))
             control.NextValue(control.Standard, control.Tolerance)
             Assert.Equal(4, control.CursorPositon)
             Assert.Equal(40.0, control.Value(1))

@@ -45,33 +45,6 @@ Public Class StatisticsTests
         Return s.Points.Select(Function(p) p.YValues(0)).ToArray()
     End Function
 
-    ''' <summary>
-    ''' Runs an action and answers each message box it shows with its default button (Yes, or OK), as
-    ''' a user pressing Enter would; returns how many there were.
-    ''' </summary>
-    Private Shared Function AnsweringMessageBoxes(action As Action) As Integer
-        Dim count = 0
-        Using timer As New Timer With {.Interval = 50}
-            AddHandler timer.Tick,
-                Sub()
-                    For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                        If box.Visible AndAlso box.DialogResult = DialogResult.None Then
-                            count += 1
-                            box.AcceptButton.PerformClick()
-                        End If
-                    Next
-                End Sub
-            timer.Start()
-            action()
-        End Using
-        Return count
-    End Function
-
-    ''' <summary>Hands a control the input event the window system would (mouse and keys have no public path).</summary>
-    Private Shared Sub Input(target As Control, handler As String, e As EventArgs)
-        target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
-    End Sub
-
     ''' <summary>A point in a chart's plot, at fractions of its width and height, from the chart area's layout.</summary>
     Private Shared Function PlotPoint(c As Chart, fx As Double, fy As Double) As Point
         Dim area = c.ChartAreas(0)
@@ -104,7 +77,7 @@ Public Class StatisticsTests
         Try
             SetLimitLines(150, 105, 890)
             Dim file = WriteLog(folder, "LINE_A_240102.csv", {ShotLine(1), ShotLine(2, "NG"), ShotLine(3)})
-            Assert.Equal(0, AnsweringMessageBoxes(Sub() LoadLog(form, file)))
+            Assert.Equal(0, AnsweringDialogs(Sub() LoadLog(form, file)))
 
             For k = 1 To 11
                 Dim c = Panel(form, k).Chart1
@@ -146,7 +119,7 @@ Public Class StatisticsTests
             ' Minutes:seconds time cells; the minutes falling back starts the next hour.
             Dim lines = {"45:00", "50:30", "30:15"}.Select(Function(time, i) time & ShotLine(i + 1).Substring(ShotLine(i + 1).IndexOf(","c)))
             Dim file = WriteLog(folder, "LINE_B_240315.csv", lines)
-            Assert.Equal(1, AnsweringMessageBoxes(Sub() LoadLog(form, file)))
+            Assert.Equal(1, AnsweringDialogs(Sub() LoadLog(form, file)))
 
             Assert.Equal({#3/15/2024 12:45:00 AM#, #3/15/2024 12:50:30 AM#, #3/15/2024 1:30:15 AM#}, form.DateTime.Cast(Of Date)().ToArray())
             Assert.Equal(3, Panel(form, 1).Chart1.Series("Series1").Points.Count)
@@ -162,7 +135,7 @@ Public Class StatisticsTests
         Dim form = ShowNewStatistics()
         Try
             Dim file = WriteLog(folder, "LINE_C_240102.csv", {ShotLine(1)})
-            Assert.Equal(1, AnsweringMessageBoxes(Sub() LoadLog(form, file)))
+            Assert.Equal(1, AnsweringDialogs(Sub() LoadLog(form, file)))
 
             Assert.Equal("", form.FileName)
             Assert.Equal(0, Panel(form, 1).DataGridViewStatistics.Rows.Count)

@@ -70,6 +70,50 @@ Friend Module TestSupport
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Runs an action and answers each dialog it shows as a user would: a message box with its default
+    ''' button (Yes, or OK), as by Enter; a file dialog with the given file, or closes it unanswered where
+    ''' none is given. Returns how many message boxes there were.
+    ''' </summary>
+    Friend Function AnsweringDialogs(action As Action, Optional file As String = Nothing) As Integer
+        Dim count = 0
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick,
+                Sub()
+                    For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToList()
+                        If box.GetType().Name = "MessageBoxForm" AndAlso box.DialogResult = DialogResult.None Then
+                            count += 1
+                            box.AcceptButton.PerformClick()
+                        ElseIf box.GetType().Name = "DialogForm" Then ' Mono's file dialog
+                            If file Is Nothing Then
+                                box.Close()
+                            Else
+                                FileNameBox(box).Text = file
+                                box.AcceptButton.PerformClick()
+                            End If
+                        End If
+                    Next
+                End Sub
+            timer.Start()
+            action()
+        End Using
+        Return count
+    End Function
+
+    ''' <summary>The file dialog's file-name box: its one combo box that takes typing.</summary>
+    Private Function FileNameBox(parent As Control) As ComboBox
+        For Each c As Control In parent.Controls
+            Dim box = If(TryCast(c, ComboBox), FileNameBox(c))
+            If box IsNot Nothing AndAlso box.DropDownStyle = ComboBoxStyle.DropDown Then Return box
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Hands a control the input event the window system would (mouse and keys have no public path).</summary>
+    Friend Sub Input(target As Control, handler As String, e As EventArgs)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
     ''' <summary>Loads a log into Statistics the way the process view hands one back.</summary>
     Friend Sub LoadLog(form As Global.TrendViewerForMPS08B.Statistics, file As String)
         form.StatisticsOpenFileName = file
