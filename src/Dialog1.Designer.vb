@@ -22,6 +22,7 @@ Partial Class Dialog1
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Dialog1))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
@@ -57,7 +58,7 @@ Partial Class Dialog1
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 27)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
         Me.TableLayoutPanel1.TabIndex = 2
         '
         'OK_Button
@@ -65,7 +66,7 @@ Partial Class Dialog1
         Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.OK_Button.Location = New System.Drawing.Point(3, 3)
         Me.OK_Button.Name = "OK_Button"
-        Me.OK_Button.Size = New System.Drawing.Size(67, 21)
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
         Me.OK_Button.TabIndex = 0
         Me.OK_Button.Text = "OK"
         '
@@ -75,9 +76,9 @@ Partial Class Dialog1
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
         Me.Cancel_Button.Name = "Cancel_Button"
-        Me.Cancel_Button.Size = New System.Drawing.Size(67, 21)
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
-        Me.Cancel_Button.Text = "キャンセル"
+        resources.ApplyResources(Me.Cancel_Button, "Cancel_Button")
         '
         'GroupBox1
         '
@@ -86,7 +87,7 @@ Partial Class Dialog1
         Me.GroupBox1.Size = New System.Drawing.Size(220, 340)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "表示するグラフ"
+        resources.ApplyResources(Me.GroupBox1, "GroupBox1")
         '
         'ChartCheckBoxes: グラフ1～12 の表示チェック (My.Settings.CheckBox1～12)
         '
@@ -115,7 +116,7 @@ Partial Class Dialog1
         Me.GroupBox2.Size = New System.Drawing.Size(304, 340)
         Me.GroupBox2.TabIndex = 1
         Me.GroupBox2.TabStop = False
-        Me.GroupBox2.Text = "流速センサ設定"
+        resources.ApplyResources(Me.GroupBox2, "GroupBox2")
         '
         'SensorComboBoxes, ThresholdNumericUpDowns: 流速センサ1～4 のチャンネルと閾値
         '(センサ1・2 は 1・2 行目、センサ3・4 は 4・5 行目)
@@ -127,7 +128,7 @@ Partial Class Dialog1
             sensorLabel.AutoSize = True
             sensorLabel.Location = New System.Drawing.Point(12, y + 4)
             sensorLabel.Name = "SensorLabel" & (i + 1)
-            sensorLabel.Text = "流速センサ" & (i + 1)
+            sensorLabel.Text = resources.GetString("SensorLabel.Text") & (i + 1)
             Me.SensorComboBoxes(i) = New System.Windows.Forms.ComboBox()
             Me.SensorComboBoxes(i).DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
             Me.SensorComboBoxes(i).Items.Add("-")
@@ -142,7 +143,7 @@ Partial Class Dialog1
             thresholdLabel.AutoSize = True
             thresholdLabel.Location = New System.Drawing.Point(190, y + 4)
             thresholdLabel.Name = "ThresholdLabel" & (i + 1)
-            thresholdLabel.Text = "閾値" & (i + 1)
+            thresholdLabel.Text = resources.GetString("ThresholdLabel.Text") & (i + 1)
             Me.ThresholdNumericUpDowns(i) = New System.Windows.Forms.NumericUpDown()
             Me.ThresholdNumericUpDowns(i).DecimalPlaces = 2
             Me.ThresholdNumericUpDowns(i).Location = New System.Drawing.Point(226, y)
@@ -160,7 +161,7 @@ Partial Class Dialog1
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 88)
         Me.Label1.Name = "Label1"
-        Me.Label1.Text = "センサ間距離1"
+        resources.ApplyResources(Me.Label1, "Label1")
         '
         'Distance1NumericUpDown
         '
@@ -175,7 +176,7 @@ Partial Class Dialog1
         Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 178)
         Me.Label2.Name = "Label2"
-        Me.Label2.Text = "センサ間距離2"
+        resources.ApplyResources(Me.Label2, "Label2")
         '
         'Distance2NumericUpDown
         '
@@ -190,14 +191,14 @@ Partial Class Dialog1
         Me.PercentCheckBox.AutoSize = True
         Me.PercentCheckBox.Location = New System.Drawing.Point(12, 206)
         Me.PercentCheckBox.Name = "PercentCheckBox"
-        Me.PercentCheckBox.Text = "閾値をピーク値に対する%で指定"
+        resources.ApplyResources(Me.PercentCheckBox, "PercentCheckBox")
         '
         'Label3
         '
         Me.Label3.AutoSize = True
         Me.Label3.Location = New System.Drawing.Point(12, 238)
         Me.Label3.Name = "Label3"
-        Me.Label3.Text = "ノイズ範囲1(s)"
+        resources.ApplyResources(Me.Label3, "Label3")
         '
         'NoiseRange1NumericUpDown
         '
@@ -212,7 +213,7 @@ Partial Class Dialog1
         Me.Label4.AutoSize = True
         Me.Label4.Location = New System.Drawing.Point(12, 268)
         Me.Label4.Name = "Label4"
-        Me.Label4.Text = "ノイズ範囲2(s)"
+        resources.ApplyResources(Me.Label4, "Label4")
         '
         'NoiseRange2NumericUpDown
         '
@@ -238,7 +239,7 @@ Partial Class Dialog1
         Me.Name = "Dialog1"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "設定"
+        resources.ApplyResources(Me, "$this")
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()

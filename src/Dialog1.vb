@@ -46,7 +46,6 @@ Public Class Dialog1
     Friend Sub Prepare(ByVal owner As IWin32Window)
         OwnerWindow = owner
         For i As Integer = 0 To 11
-            ' Statistics creates this dialog before it applies the saved culture, so the titles are set here.
             ChartCheckBoxes(i).Text = ChartTitles()(i)
             ChartCheckBoxes(i).Checked = My.Settings("CheckBox" & (i + 1))
         Next

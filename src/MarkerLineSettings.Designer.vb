@@ -22,6 +22,7 @@ Partial Class MarkerLineSettings
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MarkerLineSettings))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
@@ -50,7 +51,7 @@ Partial Class MarkerLineSettings
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 27)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
         Me.TableLayoutPanel1.TabIndex = 30
         '
         'OK_Button
@@ -58,7 +59,7 @@ Partial Class MarkerLineSettings
         Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.OK_Button.Location = New System.Drawing.Point(3, 3)
         Me.OK_Button.Name = "OK_Button"
-        Me.OK_Button.Size = New System.Drawing.Size(67, 21)
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
         Me.OK_Button.TabIndex = 0
         Me.OK_Button.Text = "OK"
         '
@@ -68,23 +69,23 @@ Partial Class MarkerLineSettings
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
         Me.Cancel_Button.Name = "Cancel_Button"
-        Me.Cancel_Button.Size = New System.Drawing.Size(67, 21)
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
-        Me.Cancel_Button.Text = "キャンセル"
+        resources.ApplyResources(Me.Cancel_Button, "Cancel_Button")
         '
         'UpperHeaderLabel
         '
         Me.UpperHeaderLabel.AutoSize = True
         Me.UpperHeaderLabel.Location = New System.Drawing.Point(200, 12)
         Me.UpperHeaderLabel.Name = "UpperHeaderLabel"
-        Me.UpperHeaderLabel.Text = "上限"
+        resources.ApplyResources(Me.UpperHeaderLabel, "UpperHeaderLabel")
         '
         'LowerHeaderLabel
         '
         Me.LowerHeaderLabel.AutoSize = True
         Me.LowerHeaderLabel.Location = New System.Drawing.Point(300, 12)
         Me.LowerHeaderLabel.Name = "LowerHeaderLabel"
-        Me.LowerHeaderLabel.Text = "下限"
+        resources.ApplyResources(Me.LowerHeaderLabel, "LowerHeaderLabel")
         '
         'ChartLabels, UpperNumericUpDowns, LowerNumericUpDowns: グラフ1～12 の閾値
         '(My.Settings.memoryupline1～12, memorydownline1～12)
@@ -123,14 +124,14 @@ Partial Class MarkerLineSettings
         Me.NoteLabel.AutoSize = True
         Me.NoteLabel.Location = New System.Drawing.Point(200, 348)
         Me.NoteLabel.Name = "NoteLabel"
-        Me.NoteLabel.Text = "0 の線は表示しません"
+        resources.ApplyResources(Me.NoteLabel, "NoteLabel")
         '
         'LineWidthLabel
         '
         Me.LineWidthLabel.AutoSize = True
         Me.LineWidthLabel.Location = New System.Drawing.Point(12, 373)
         Me.LineWidthLabel.Name = "LineWidthLabel"
-        Me.LineWidthLabel.Text = "線の太さ"
+        resources.ApplyResources(Me.LineWidthLabel, "LineWidthLabel")
         '
         'LineWidthNumericUpDown
         '
@@ -147,12 +148,13 @@ Partial Class MarkerLineSettings
         Me.UpperColorLabel.AutoSize = True
         Me.UpperColorLabel.Location = New System.Drawing.Point(12, 399)
         Me.UpperColorLabel.Name = "UpperColorLabel"
-        Me.UpperColorLabel.Text = "上限線の色"
+        resources.ApplyResources(Me.UpperColorLabel, "UpperColorLabel")
         '
         'UpperColorComboBox
         '
         Me.UpperColorComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.UpperColorComboBox.Items.AddRange(New Object() {"赤", "青", "黒"})
+        Me.UpperColorComboBox.Items.AddRange(New Object() {resources.GetString("ColorItems"), resources.GetString("ColorItems1"), resources.GetString("ColorItems2")})
+        Me.UpperColorComboBox.ItemHeight = 18
         Me.UpperColorComboBox.Location = New System.Drawing.Point(200, 396)
         Me.UpperColorComboBox.Name = "UpperColorComboBox"
         Me.UpperColorComboBox.Size = New System.Drawing.Size(90, 20)
@@ -163,12 +165,13 @@ Partial Class MarkerLineSettings
         Me.LowerColorLabel.AutoSize = True
         Me.LowerColorLabel.Location = New System.Drawing.Point(12, 425)
         Me.LowerColorLabel.Name = "LowerColorLabel"
-        Me.LowerColorLabel.Text = "下限線の色"
+        resources.ApplyResources(Me.LowerColorLabel, "LowerColorLabel")
         '
         'LowerColorComboBox
         '
         Me.LowerColorComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.LowerColorComboBox.Items.AddRange(New Object() {"赤", "青", "黒"})
+        Me.LowerColorComboBox.Items.AddRange(New Object() {resources.GetString("ColorItems"), resources.GetString("ColorItems1"), resources.GetString("ColorItems2")})
+        Me.LowerColorComboBox.ItemHeight = 18
         Me.LowerColorComboBox.Location = New System.Drawing.Point(200, 422)
         Me.LowerColorComboBox.Name = "LowerColorComboBox"
         Me.LowerColorComboBox.Size = New System.Drawing.Size(90, 20)
@@ -197,7 +200,7 @@ Partial Class MarkerLineSettings
         Me.Name = "MarkerLineSettings"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "閾値線設定"
+        resources.ApplyResources(Me, "$this")
         Me.TableLayoutPanel1.ResumeLayout(False)
         CType(Me.LineWidthNumericUpDown, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

@@ -22,6 +22,7 @@ Partial Class StatisticsChartControlDialog
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(StatisticsChartControlDialog))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
@@ -55,7 +56,7 @@ Partial Class StatisticsChartControlDialog
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 27)
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
         Me.TableLayoutPanel1.TabIndex = 2
         '
         'OK_Button
@@ -63,7 +64,7 @@ Partial Class StatisticsChartControlDialog
         Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.OK_Button.Location = New System.Drawing.Point(3, 3)
         Me.OK_Button.Name = "OK_Button"
-        Me.OK_Button.Size = New System.Drawing.Size(67, 21)
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
         Me.OK_Button.TabIndex = 0
         Me.OK_Button.Text = "OK"
         '
@@ -73,9 +74,9 @@ Partial Class StatisticsChartControlDialog
         Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
         Me.Cancel_Button.Name = "Cancel_Button"
-        Me.Cancel_Button.Size = New System.Drawing.Size(67, 21)
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
-        Me.Cancel_Button.Text = "キャンセル"
+        resources.ApplyResources(Me.Cancel_Button, "Cancel_Button")
         '
         'GroupBox1
         '
@@ -89,7 +90,7 @@ Partial Class StatisticsChartControlDialog
         Me.GroupBox1.Size = New System.Drawing.Size(276, 102)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Y軸"
+        resources.ApplyResources(Me.GroupBox1, "GroupBox1")
         '
         'YAutoCheckBox
         '
@@ -99,14 +100,14 @@ Partial Class StatisticsChartControlDialog
         Me.YAutoCheckBox.Location = New System.Drawing.Point(12, 20)
         Me.YAutoCheckBox.Name = "YAutoCheckBox"
         Me.YAutoCheckBox.TabIndex = 0
-        Me.YAutoCheckBox.Text = "自動"
+        resources.ApplyResources(Me.YAutoCheckBox, "YAutoCheckBox")
         '
         'Label1
         '
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 48)
         Me.Label1.Name = "Label1"
-        Me.Label1.Text = "最小値"
+        resources.ApplyResources(Me.Label1, "Label1")
         '
         'YMinimumNumericUpDown
         '
@@ -124,7 +125,7 @@ Partial Class StatisticsChartControlDialog
         Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 75)
         Me.Label2.Name = "Label2"
-        Me.Label2.Text = "最大値"
+        resources.ApplyResources(Me.Label2, "Label2")
         '
         'YMaximumNumericUpDown
         '
@@ -148,7 +149,7 @@ Partial Class StatisticsChartControlDialog
         Me.GroupBox2.Size = New System.Drawing.Size(276, 74)
         Me.GroupBox2.TabIndex = 1
         Me.GroupBox2.TabStop = False
-        Me.GroupBox2.Text = "X軸"
+        resources.ApplyResources(Me.GroupBox2, "GroupBox2")
         '
         'XAutoCheckBox
         '
@@ -158,14 +159,14 @@ Partial Class StatisticsChartControlDialog
         Me.XAutoCheckBox.Location = New System.Drawing.Point(12, 20)
         Me.XAutoCheckBox.Name = "XAutoCheckBox"
         Me.XAutoCheckBox.TabIndex = 0
-        Me.XAutoCheckBox.Text = "全ショット表示"
+        resources.ApplyResources(Me.XAutoCheckBox, "XAutoCheckBox")
         '
         'Label3
         '
         Me.Label3.AutoSize = True
         Me.Label3.Location = New System.Drawing.Point(12, 48)
         Me.Label3.Name = "Label3"
-        Me.Label3.Text = "表示ショット数"
+        resources.ApplyResources(Me.Label3, "Label3")
         '
         'XSizeNumericUpDown
         '
@@ -194,7 +195,7 @@ Partial Class StatisticsChartControlDialog
         Me.Name = "StatisticsChartControlDialog"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "座標軸設定"
+        resources.ApplyResources(Me, "$this")
         Me.TableLayoutPanel1.ResumeLayout(False)
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()

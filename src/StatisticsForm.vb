@@ -6,7 +6,7 @@ Imports System.Drawing.Printing
 Partial Public Class Statistics
     Inherits System.Windows.Forms.Form
 
-    Dim Dialog As New Dialog1()
+    Dim Dialog As Dialog1
     Dim LineCount As Integer = 0
     Dim LineUpdateCount As Integer = 0
     Dim ChartCount As Integer = 0
@@ -190,6 +190,7 @@ Public Sub New()
 			'言語ファイルの読み込み
 			My.Application.ChangeUICulture(language)
 		End If
+		Dialog = New Dialog1() ' after the culture, so the settings dialog loads its texts in that language
 
 		' この呼び出しは、Windows フォーム デザイナで必要です。
 		InitializeComponent()

@@ -24,6 +24,24 @@ Public Class LanguageTests
             Dim title = Global.TrendViewerForMPS08B.My.Resources.ResourceManager.GetString("積分値", english)
             Assert.NotEqual("積分値", title)
             Assert.Equal(title, form.StatisticsChartControl1.Chart1.Titles(0).Text)
+
+            ' The settings dialog as 画面切替 → 設定 shows it, closed with its Cancel button.
+            Dim dialogTexts As New ComponentResourceManager(GetType(Global.TrendViewerForMPS08B.Dialog1))
+            Dim expectedCancel = dialogTexts.GetString("Cancel_Button.Text", english)
+            Assert.NotEqual(dialogTexts.GetString("Cancel_Button.Text", CultureInfo.InvariantCulture), expectedCancel)
+            Dim shownCancel As String = Nothing
+            Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler timer.Tick,
+                    Sub()
+                        For Each dialog In Application.OpenForms.OfType(Of Global.TrendViewerForMPS08B.Dialog1)().Where(Function(d) d.Visible).ToList()
+                            shownCancel = dialog.Cancel_Button.Text
+                            dialog.Cancel_Button.PerformClick()
+                        Next
+                    End Sub
+                timer.Start()
+                form.設定ToolStripMenuItem.PerformClick()
+            End Using
+            Assert.Equal(expectedCancel, shownCancel)
         Finally
             If form IsNot Nothing Then form.Close()
             Forms.ProcessForm = Nothing
