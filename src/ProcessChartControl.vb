@@ -235,6 +235,14 @@ Public Class ProcessChartControl
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's DataGridView raises no CurrentCellDirtyStateChanged for a check box click, so the click
+    ''' itself commits the box there (where the edit is already committed, this changes nothing).
+    ''' </summary>
+    Private Sub DataGridViewStatistics_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewStatistics.CellContentClick
+        If e.ColumnIndex = 0 Then DataGridViewStatistics.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
     Public Property Filename As String
         Set(ByVal value As String)
             LogFilename = value

@@ -710,6 +710,7 @@ Public Class ProcessForm
             Else
                 MsgBox(My.Resources.String7 & FileName & My.Resources.String8 & vbCrLf & My.Resources.String9)
                 FileName = "" 'データが0個以下でファイル名をリセット
+                TrendLord = False ' no log is loaded now, so 更新 leaves the progress alone
             End If
             If Not ProcessFormVisible Then
                 progresbarupdate = True

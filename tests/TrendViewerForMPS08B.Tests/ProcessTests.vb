@@ -214,6 +214,11 @@ Public Class ProcessTests
             Assert.Equal(1, AnsweringDialogs(Sub() view.読込ToolStripMenuItem.PerformClick(), log))
             Assert.False(view.IsDisposed)
             Assert.Equal(0, view.StatisticsChartControl2.DataGridViewStatistics.Rows.Count)
+
+            ' 更新 after the message reads its settings file and leaves the progress of no log alone.
+            AnsweringDialogs(Sub() view.UpdateButton.PerformClick(), Path.Combine(root, "Settings", "LINE1.xml"))
+            Assert.Equal(TV.My.Resources.設定ファイル & ":LINE1", view.SettingFileNameLabel.Text)
+            Assert.False(view.IsDisposed)
         Finally
             CloseAll(root)
         End Try
