@@ -426,7 +426,7 @@ Public Class ProcessForm
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(ProcessDateTime)
-            .SetChartData(ProcessPkPrs)
+            .SetChartData(ProcessIntegDat)
         End With
 
         With StatisticsChartControl1
@@ -616,14 +616,14 @@ Public Class ProcessForm
 
     ' チャートのShotNoを更新する
     Private Sub ChartUpdate()
-        Dim currentend As Integer = ChartCount
+        Dim currentend As Integer = ChartCount - 1 ' nothing drawn leaves ChartCount as it is
 
         With StatisticsChartControl2
             .IntervalX = 1
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(ProcessDateTime)
-            .SetChartData(ProcessPkPrs)
+            .SetChartData(ProcessIntegDat)
         End With
 
         With StatisticsChartControl1
@@ -631,7 +631,7 @@ Public Class ProcessForm
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(ProcessDateTime)
-            .SetChartData(ProcessIntegDat)
+            .SetChartData(ProcessPkPrs)
         End With
         'プロセスチャート2でNG円で囲う
         If ProcessLineCount > ProcessLineUpdateCount Then
@@ -896,6 +896,8 @@ Public Class ProcessForm
 
                 End If
             End While
+            psr.Close()
+            pfs.Close()
             DoubleProductmeasuringtime = Double.Parse(productmeasuringtime)
             ' The file's measuringTime is divided by 1000 before it is shown and used as the cycle
             ' time, so 25000 becomes 25.
@@ -948,6 +950,8 @@ Public Class ProcessForm
 
             End If
         End While
+        psr.Close()
+        pfs.Close()
 
         DoubleProductmeasuringtime = Double.Parse(productmeasuringtime)
         ' Same scaling as in SettingFileRead.
@@ -1028,9 +1032,9 @@ Public Class ProcessForm
             totalhour = hour - starthour
             totalminute = minute - startminute
             totalsecond = second - startsecond
-            ' Only the day, hour, minute and second differences enter the total. For example, a
-            ' first shot at 08:00:00 and a last at 10:30:00 on the same day give 9000 s.
-            TotalTime = totalday * 86400 + totalhour * 3600 + totalminute * 60 + totalsecond '全経過時間
+            ' The seconds from the first shot to the last. For example, a first shot at 08:00:00
+            ' and a last at 10:30:00 on the same day give 9000 s.
+            TotalTime = DateDiff(DateInterval.Second, ProcessDateTime.Item(0), ProcessDateTime.Item(ProcessDateTime.Count - 1)) '全経過時間
             ' The / operator divides as Double and the result goes into an Integer, so the
             ' percentage ends up whole. For example, 30 s × 240 lines over 9000 s gives 80. A
             ' TotalTime of 0 gives Infinity or NaN, which the Integer conversion rejects with an
@@ -1149,7 +1153,7 @@ Public Class ProcessForm
         totalhour = hour - starthour
         totalminute = minute - startminute
         totalsecond = second - startsecond
-        TotalTime = totalday * 86400 + totalhour * 3600 + totalminute * 60 + totalsecond '全経過時間
+        TotalTime = DateDiff(DateInterval.Second, ProcessDateTime.Item(0), ProcessDateTime.Item(ProcessDateTime.Count - 1)) '全経過時間
         Operatingrate = Math.Round(INTOperatingTime / TotalTime * 100, 1) '稼働率
         If Operatingrate > 100 Then
             Operatingrate = 100

@@ -279,7 +279,7 @@ Partial Public Class Statistics
 
                         ' A flow break follows every second visible control, so MaxRows counts
                         ' only full pairs. For example, 5 visible controls give MaxCount 5 and
-                        ' MaxRows 2 here, and the remainder check below raises MaxRows to 3.
+                        ' MaxRows 2 here, and the check below raises MaxRows to 3.
                         If MaxCount Mod 2 = 0 And MaxCount > 0 Then
                             'コントロールの最大表示行数を＋１する
                             MaxRows += 1
@@ -298,9 +298,9 @@ Partial Public Class Statistics
             MaxRows = 1
         End If
 
-        'コントロールの最大表示回数をコントロールの指定の表列数で割った余りが０より大きい場合、
+        '行数×列数にコントロールの最大表示回数が収まらない場合、
         'コントロールを表示するために行を追加する
-        If MaxCount Mod MaxRows > 0 Then
+        If MaxCount > MaxRows * FormColumns Then
             MaxRows = MaxRows + 1
 
         End If
@@ -442,7 +442,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(PkPrs)
+            .SetChartData(IntegDat)
         End With
 #End Region
 
@@ -453,7 +453,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(PkTime)
+            .SetChartData(PkPrs)
         End With
 #End Region
 
@@ -464,7 +464,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(PointMoni)
+            .SetChartData(IntegPkDat)
         End With
 #End Region
 
@@ -475,7 +475,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(EjctDat)
+            .SetChartData(PkTime)
         End With
 #End Region
 
@@ -486,7 +486,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(IntegDat)
+            .SetChartData(SectionAve)
         End With
 #End Region
 
@@ -497,7 +497,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(IntegPkDat)
+            .SetChartData(SectionInteg1)
         End With
 #End Region
 
@@ -509,7 +509,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(Interval)
+            .SetChartData(SectionInteg2)
         End With
 #End Region
 
@@ -521,7 +521,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(SectionAve)
+            .SetChartData(PointMoni)
         End With
 #End Region
 
@@ -533,7 +533,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(SectionInteg1)
+            .SetChartData(EjctDat)
         End With
 #End Region
 
@@ -545,7 +545,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(SectionInteg2)
+            .SetChartData(RiseTime)
         End With
 #End Region
 
@@ -556,7 +556,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(RiseTime)
+            .SetChartData(Falltime)
         End With
 #End Region
 
@@ -567,7 +567,7 @@ Partial Public Class Statistics
             .Filename = FileName
             .SetShotNo(ShotNo)
             .SetDateTime(DateTime)
-            .SetChartData(Falltime)
+            .SetChartData(Interval)
         End With
 #End Region
 

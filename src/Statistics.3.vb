@@ -253,7 +253,7 @@ Partial Public Class Statistics
         If FileName = "" Then
             opnFileDlg.InitialDirectory = Environment.GetEnvironmentVariable("USERPROFILE") & "\MMS_DATA"
         Else
-            opnFileDlg.InitialDirectory = IO.Path.GetFullPath(FileName)
+            opnFileDlg.InitialDirectory = IO.Path.GetDirectoryName(FileName)
         End If
         opnFileDlg.Filter = My.Resources.String5
         opnFileDlg.FilterIndex = 1

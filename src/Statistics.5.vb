@@ -14,7 +14,7 @@ Partial Public Class Statistics
     Private Sub ChartUpdate()
         Dim X, i, j, k, n2 As Integer
 
-        X = ChartCount
+        X = ChartCount - 1
 
         If LineCount > LineUpdateCount Then
 
@@ -303,7 +303,7 @@ Partial Public Class Statistics
 
             ' X ends as the last index added by the final loop that ran, normally the Interval
             ' loop, so all lists must grow in step. If no loop adds anything, X stays at
-            ' ChartCount and ChartCount still goes up by one. Example: ChartCount 10 and 15
+            ' ChartCount - 1 and ChartCount is unchanged. Example: ChartCount 10 and 15
             ' entries give j from 10 to 14, X 14 and ChartCount 15.
             ChartCount = X + 1
 
@@ -323,7 +323,7 @@ Partial Public Class Statistics
             StatisticsChartControl11.Chart1.ChartAreas(0).AxisX.ScaleView.Position = ChartCount - StatisticsChartControl11.Chart1.ChartAreas(0).AxisX.ScaleView.Size
             StatisticsChartControl12.Chart1.ChartAreas(0).AxisX.ScaleView.Position = ChartCount - StatisticsChartControl12.Chart1.ChartAreas(0).AxisX.ScaleView.Size
 
-            ' A result of 1 means either that nothing was added from an empty start or that only
+            ' A result of 0 means that nothing was added from an empty start, and 1 that only
             ' one shot exists. Both cases show the no-data message instead of building the table.
             If ChartCount > 1 Then
                 TableUpdate()

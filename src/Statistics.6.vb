@@ -229,6 +229,8 @@ System.IO.FileShare.ReadWrite)
         FlowSpeed2 = 0
 
         Dim tempstr As String = SR.ReadToEnd() '読み込み
+        SR.Close()
+        fs.Close()
         ' Lines are split on CR+LF only.
         FlowtempArray = Split(tempstr, vbCrLf)
         Dim chdata(32) As ArrayList
@@ -359,9 +361,6 @@ System.IO.FileShare.ReadWrite)
 
         ToolStripStatusLabel11.Text = My.Resources.流速計算結果 & Math.Round(FlowSpeed, 1)
         ToolStripStatusLabel12.Text = My.Resources.流速計算結果 & Math.Round(FlowSpeed2, 1)
-
-        SR.Close()
-        fs.Close()
 
     End Sub
     Private Sub FlowSpeedLogSave()

@@ -244,12 +244,12 @@ Public Class StatisticsChartControl
                 Sigma = Math.Sqrt(Counter.Select(Function(x) (x - avg) ^ 2).Sum() / Counter.Count())
                 ' The last value is sum × Interval. For example, samples summing to 120 with
                 ' Interval 0.01 give 1.2.
-                DataGridViewStatistics.Rows.Add(New Object() {True, i, avg, Counter.Max(), Counter.Min(), Sigma, Counter.Max, Counter.Sum * Interval})
+                DataGridViewStatistics.Rows.Add(New Object() {CHonoff(i), i, avg, Counter.Max(), Counter.Min(), Sigma, Counter.Max, Counter.Sum * Interval})
 
             ElseIf Counter.Length = 0 Then
                 avg = 0
                 Sigma = 0
-                DataGridViewStatistics.Rows.Add(New Object() {True, i, avg, Sigma})
+                DataGridViewStatistics.Rows.Add(New Object() {CHonoff(i), i, avg, Sigma})
             End If
             Chart1.ApplyPaletteColors()
             Me.DataGridViewStatistics.Item(1, i - 1).Style.BackColor = Chart1.Series("Series" & i).Color
@@ -364,6 +364,7 @@ Public Class StatisticsChartControl
 
             If FCursor.Position <= 0 Then
                 FCursor.Position = 1
+                ChartCursorPositon = FCursor.Position
             End If
 
             If FCursor.Position >= LogShotNo.Count Then

@@ -163,6 +163,8 @@ Public Class WaveForm
         ' Rows must end in CR LF; header(1) is the period row, header(2) the channel titles, and
         ' data starts at index 4.
         Dim header As Array = Split(sr.ReadToEnd(), vbCrLf)
+        sr.Close()
+        fs.Close()
         ' Index matches the CSV column number ch; 0 to 32 gives 33 lists.
         Dim o(32) As ArrayList
         Dim chdataname As Array
@@ -247,6 +249,7 @@ Public Class WaveForm
 
         'データ読み込み部
         For row As Integer = startsamplingtime To header.Length - 1
+            If header(row) = "" Then Continue For ' the end of the last line
             chdata = Split(header(row), ",")
             ' The time column goes to o(0), which the percent-mode search reads as the time.
             o(0).Add(chdata(0))
@@ -344,7 +347,7 @@ Public Class WaveForm
 
 
             '閾値を超えたときの時間を検知
-            For i As Integer = 0 To o(0).Count - 2
+            For i As Integer = 0 To o(0).Count - 1
 
                 ' The sensor number string is converted to the column index; LBound(o) is 0, so
                 ' this reads sample i. Sensors 3 and 4 use noise range 2.
@@ -404,9 +407,6 @@ Public Class WaveForm
             FlowSpeed2 = FlowSenserWaveDistance2 / FlowΔtime2
             波形流速結果2.Text = My.Resources.流速計算結果 & Math.Round(FlowSpeed2, 1)
         End If
-
-        sr.Close()
-        fs.Close()
 
         Me.Text = Path.GetFileNameWithoutExtension(filename)
 

@@ -9,7 +9,8 @@ Imports TV = TrendViewerForMPS08B
 Public Class ProcessTests
 
     Private Const Channels As Integer = 2
-    Private Shared ReadOnly FirstShot As New Date(2024, 1, 15, 8, 0, 0)
+    ' The third shot falls in the next month, which the operating rate must count across.
+    Private Shared ReadOnly FirstShot As New Date(2024, 1, 31, 23, 58, 0)
 
     ' Shots are a minute apart. Integral cells hold 100 + 10 × shot + channel, peak cells 200 + 10 × shot + channel.
     Private Shared Function Shot(number As Integer, judge As String, Optional channels As Integer = ProcessTests.Channels) As String
@@ -136,6 +137,9 @@ Public Class ProcessTests
             Assert.Equal(Color.Coral, view.BackColor)
             Assert.Equal({"40%", "70%", (33.3).ToString() & "%"}, {view.Label5.Text, view.Label8.Text, view.Label10.Text})
 
+            ' A header line on a tick of its own adds no shot, and the next shot still follows.
+            File.AppendAllLines(log, {LogHeader(Channels)})
+            PumpUntil(Function() False, 1)
             File.AppendAllLines(log, {Shot(7, "OK")})
             PumpUntil(Function() view.StatisticsChartControl2.Chart1.Series("Series1").Points.Count >= 7)
 

@@ -162,10 +162,17 @@ Public Class StatisticsTests
             Assert.Equal(4, Panel(form, 12).Chart1.Series("Series1").Points.Count)
             Assert.Equal({1, 2, 3, 4}.Average(Function(s) Value(1, 1, s)), CDbl(Panel(form, 2).DataGridViewStatistics.Rows(0).Cells(2).Value), 9)
 
-            form.統計ToolStripMenuItem.PerformClick()
+            ' A header line on a tick of its own adds no shot, and the next shot still follows.
+            System.IO.File.AppendAllText(file, LogHeader(Channels) & vbCrLf)
+            PumpUntil(Function() False, 1)
             System.IO.File.AppendAllText(file, ShotLine(5) & vbCrLf)
+            Assert.True(PumpUntil(Function() series.Points.Count = 5, 5))
+            Assert.Equal(Value(1, 1, 5), series.Points(4).YValues(0))
+
+            form.統計ToolStripMenuItem.PerformClick()
+            System.IO.File.AppendAllText(file, ShotLine(6) & vbCrLf)
             PumpUntil(Function() False, 1.5)
-            Assert.Equal(4, series.Points.Count)
+            Assert.Equal(5, series.Points.Count)
         Finally
             form.Close()
             Directory.Delete(folder, True)
@@ -197,8 +204,22 @@ Public Class StatisticsTests
 
             form = ShowNewStatistics()
             Assert.Equal(form.Width, Panel(form, 1).Width)
+            form.Close()
+
+            ' Three charts in two columns take two rows.
+            For i = 4 To 12
+                settings("CheckBox" & i) = False
+            Next
+            settings.FormColumn = 2
+            settings.Save()
+            form = ShowNewStatistics()
+            Assert.Equal(CInt(form.FlowLayoutPanel1.Height / 2 - 9), Panel(form, 1).Height)
+            Assert.True(Panel(form, 3).Bottom <= form.FlowLayoutPanel1.Height)
         Finally
             form.Close()
+            For i = 4 To 12
+                settings("CheckBox" & i) = True
+            Next
             settings.FormColumn = 1
             settings.Save()
         End Try
@@ -233,6 +254,10 @@ Public Class StatisticsTests
             expectShot(clicked + 1)
             PressKey(form, Keys.Left)
             expectShot(clicked)
+            ' A click at the left end of the plot puts the cursor on the first shot.
+            Mouse(third.Chart1, "OnMouseDown", PlotPoint(third.Chart1, 0, 0.5))
+            Mouse(third.Chart1, "OnMouseUp", PlotPoint(third.Chart1, 0, 0.5))
+            expectShot(1)
 
             ' Channel 1's row: average 12 ± σ 9.8 over its offsets 0, 10, 10, 10, 30.
             Dim row = third.DataGridViewStatistics.GetRowDisplayRectangle(0, False)
