@@ -234,7 +234,7 @@ Public Class ProcessForm
     '**************************************
     ' プロセスチャートログファイルの読み込み
     '**************************************
-    Private Sub 手動読込ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 読込ToolStripMenuItem.Click
+    Private Sub 読込ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 読込ToolStripMenuItem.Click
 
         ' Fresh lists for each load, so a second file does not append to the first.
         ProcessDateTime = New ArrayList() ' ↓$$※複数開くときのために初期化※$$
@@ -1469,15 +1469,15 @@ Public Class ProcessForm
         ' an empty file leaves ja-JP, and an unknown culture name throws.
         If My.Computer.FileSystem.FileExists(processinifile) Then
             Dim strline As String
-            Dim rftcultuer As String = "ja-JP"
+            Dim culture As String = "ja-JP"
             Dim freenum As Integer = FreeFile()
             FileOpen(freenum, processinifile, OpenMode.Input)
             Do While Not (EOF(freenum))
                 strline = LineInput(freenum)
-                rftcultuer = strline
+                culture = strline
             Loop
             FileClose(freenum)
-            My.Application.ChangeUICulture((rftcultuer))
+            My.Application.ChangeUICulture((culture))
         End If
 
         ' --- この呼び出しは、Windows フォーム デザイナで必要です。---

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class Statistics
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Statistics_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 #Region "データグリッドビューのカラムを非表示にする"
         ' The first two grid columns of the twelfth chart control are hidden.
@@ -324,7 +324,7 @@ Partial Public Class Statistics
 
         Next
 
-        'Form1の列数を１から表示する
+        'フォームの列数を１から表示する
         For i As Integer = 1 To 12
             If FormColumns = 1 Then
                 Dim sc As StatisticsChartControl =
@@ -352,7 +352,7 @@ Partial Public Class Statistics
     End Sub
 
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+    Private Sub Statistics_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
 
         ' Every resize of the form redoes the whole layout.
         StatisticsForm_Resize()

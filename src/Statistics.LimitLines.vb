@@ -11,7 +11,7 @@ Partial Public Class Statistics
     Inherits System.Windows.Forms.Form
 
 
-#Region "加热带温度实时统计chart画线"
+#Region "閾値線描画"
 
     ''' <summary>
     ''' Rebuilds the upper and lower limit lines on all twelve statistics charts from the stored

@@ -42,7 +42,7 @@ Partial Public Class Statistics
     End Sub
 #End Region
 
-#Region "1秒更新処理"
+#Region "0.5秒更新処理"
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
         If FileName = "" Then Exit Sub
         ReadSr()

@@ -170,7 +170,7 @@ Partial Public Class Statistics
     ''' sender is LastSelection rather than a button, so those handlers must not assume the sender
     ''' is a Button. The KeyEventArgs is passed on as their EventArgs.
     ''' </summary>
-    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Statistics_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Writes every key code to the console with no separator or newline, including keys that
         ' none of the branches below handle.
         Console.Write(e.KeyValue)

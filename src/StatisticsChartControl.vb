@@ -344,7 +344,7 @@ Public Class StatisticsChartControl
     End Sub
 #End Region
 
-#Region "CurdorPositionChanged Event"
+#Region "CursorPositionChanged Event"
     Private Sub Chart1_CursorPositionChanged(ByVal sender As System.Object, ByVal e As DataVisualization.Charting.CursorEventArgs) Handles Chart1.CursorPositionChanged
         If e.Axis.Name = "X axis" And Filename <> "" Then
 

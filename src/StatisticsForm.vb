@@ -151,7 +151,7 @@ Partial Public Class Statistics
         LanguageMsg()
     End Sub
 
-    Private Sub 日本語ToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日本語ToolStripMenuItem.Click
+    Private Sub 日本語ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日本語ToolStripMenuItem.Click
         Dim language As String = "ja-JP"
         WriteCulture(language)
         ProcessForm.ProcessFormWriteCulture(language)

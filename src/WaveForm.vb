@@ -525,7 +525,7 @@ Public Class WaveForm
     ''' form, or for left and right on ProcessForm when Statistics has none. KeyPreview makes the
     ''' form see keys first.
     ''' </summary>
-    Private Sub Form1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub WaveForm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         Console.Write(e.KeyValue)
         Select Case e.KeyValue
