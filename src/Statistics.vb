@@ -174,29 +174,27 @@ Partial Public Class Statistics
         ' Writes every key code to the console with no separator or newline, including keys that
         ' none of the branches below handle.
         Console.Write(e.KeyValue)
-        ' 37 is Keys.Left. Each If stands alone, but a key value can match only one of them, so at
+        ' Each If stands alone, but a key value can match only one of them, so at
         ' most one handler runs per key press.
-        If e.KeyValue = 37 Then
+        If e.KeyValue = Keys.Left Then
             '←キーで　前のグラフ選択
             Button1_Click(LastSelection, e)
             ' SuppressKeyPress also sets Handled, so no KeyPress follows and the focused control
             ' does not act on the same arrow key as well.
             e.SuppressKeyPress = True
         End If
-        ' 39 is Keys.Right.
-        If e.KeyValue = 39 Then
+        If e.KeyValue = Keys.Right Then
             '→キーで　次のグラフ選択
             Button2_Click(LastSelection, e)
             e.SuppressKeyPress = True
         End If
-        ' 40 is Keys.Down. Down goes to Button3_Click and Up goes to Button4_Click, so the key
+        ' Down goes to Button3_Click and Up goes to Button4_Click, so the key
         ' order is the reverse of the button numbering.
-        If e.KeyValue = 40 Then
+        If e.KeyValue = Keys.Down Then
             Button3_Click(LastSelection, e)
             e.SuppressKeyPress = True
         End If
-        ' 38 is Keys.Up.
-        If e.KeyValue = 38 Then
+        If e.KeyValue = Keys.Up Then
             Button4_Click(LastSelection, e)
             e.SuppressKeyPress = True
         End If
