@@ -65,7 +65,6 @@ Public Class ProcessChartControl
         FCursor.IsUserEnabled = True
         FCursor.IsUserSelectionEnabled = True
         FCursor.Interval = 1
-        Dim ChartArea As New ChartArea
         Chart1.ChartAreas("ChartArea1").CursorX = FCursor
 
 
@@ -78,8 +77,6 @@ Public Class ProcessChartControl
 
 
     Private Sub ProcessChartControl_Resize(sender As System.Object, e As System.EventArgs) Handles MyBase.Resize
-        Dim control As Control = CType(sender, Control)
-
         If sender.width < 400 Then
             Chart1.Width = sender.width
             Me.DataGridViewStatistics.Visible = False
@@ -433,14 +430,12 @@ Public Class ProcessChartControl
         For i = 2 To a.Length - 2
             FilenameDateTime = FilenameDateTime + "_" + a(i)
         Next i
-        Dim Filename As String = a(a.Length - 1)
-        Dim Shotnumber, Shotnumber2 As Integer
+        Dim Shotnumber As Integer
         Shotnumber = LogShotNo(id - 1)
-        Dim Shotdatetime, Shotdatetime2 As Date
+        Dim Shotdatetime As Date
         Shotdatetime = LogDateTime(id - 1)
-        Shotdatetime2 = Shotdatetime
         Dim Shotnumberstring As String = String.Format("{0:000000}", Shotnumber)
-        Dim Shotdatetimestring As String = String.Format("{0:HHmmss}", Shotdatetime2)
+        Dim Shotdatetimestring As String = String.Format("{0:HHmmss}", Shotdatetime)
         Dim WaveName As String = name1 + "_" + Shotdatetimestring + "_" + Shotnumberstring + ".csv"
 
 
@@ -463,12 +458,10 @@ Public Class ProcessChartControl
         For i = 2 To a.Length - 2
             FilenameDateTime = FilenameDateTime + "_" + a(i)
         Next i
-        Dim Filename As String = a(a.Length - 1)
-        Dim Shotnumber, Shotnumber2 As Integer
+        Dim Shotnumber As Integer
         Shotnumber = LogShotNo(id - 1)
-        Dim Shotdatetime, Shotdatetime2 As Date
+        Dim Shotdatetime As Date
         Shotdatetime = LogDateTime(id - 1)
-        Shotdatetime2 = Shotdatetime
 
         Dim AllWaveFiles() As String
         AllWaveFiles = IO.Directory.GetFiles(System.IO.Path.GetDirectoryName(Logfilename))

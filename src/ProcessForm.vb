@@ -95,25 +95,6 @@ Public Class ProcessForm
     Private underbercount As Integer
     Public Processvalue() As Double '一つの表にするため
 
-    ' 各成形機の稼働時間
-    Private year As Integer
-    Private month As Integer
-    Private day As Integer
-    Private hour As Integer
-    Private minute As Integer
-    Private second As Integer
-    Private startyear As Integer
-    Private startmonth As Integer
-    Private startday As Integer
-    Private starthour As Integer
-    Private startminute As Integer
-    Private startsecond As Integer
-    Private totalyear As Integer
-    Private totalmonth As Integer
-    Private totalday As Integer
-    Private totalhour As Integer
-    Private totalminute As Integer
-    Private totalsecond As Integer
     ' 各成形機の完成時間
     Private ProductionComphour As Double
     Private ProductionCompminute As Double
@@ -374,7 +355,6 @@ Public Class ProcessForm
         Dim ReadLine As String = String.Empty
         Dim Stw As New Stopwatch()
         Stw.Start() '読み込み速度測定開始
-        Dim Word = My.Settings.memoryupline1
         While psr.Peek >= 0 'リードを進めて数値がプラスなら
 
             ' The file is reopened on every call, and lines before ProcessLineCount are skipped,
@@ -731,36 +711,14 @@ Public Class ProcessForm
         Dim line1 As Double = My.Settings.memoryupline1
         Dim line2 As Double = My.Settings.memoryupline2
         Dim line3 As Double = My.Settings.memoryupline3
-        Dim line4 As Double = My.Settings.memoryupline4
-        Dim line5 As Double = My.Settings.memoryupline5
-        Dim line6 As Double = My.Settings.memoryupline6
-        Dim line7 As Double = My.Settings.memoryupline7
-        Dim line8 As Double = My.Settings.memoryupline8
-        Dim line9 As Double = My.Settings.memoryupline9
-        Dim line10 As Double = My.Settings.memoryupline10
-        Dim line11 As Double = My.Settings.memoryupline11
-        Dim line12 As Double = My.Settings.memoryupline12
 
 
         Dim DLine1 As Double = My.Settings.memorydownline1
         Dim DLine2 As Double = My.Settings.memorydownline2
-        Dim DLine3 As Double = My.Settings.memorydownline3
-        Dim DLine4 As Double = My.Settings.memorydownline4
-        Dim DLine5 As Double = My.Settings.memorydownline5
-        Dim DLine6 As Double = My.Settings.memorydownline6
-        Dim DLine7 As Double = My.Settings.memorydownline7
-        Dim DLine8 As Double = My.Settings.memorydownline8
-        Dim DLine9 As Double = My.Settings.memorydownline9
-        Dim DLine10 As Double = My.Settings.memorydownline10
-        Dim DLine11 As Double = My.Settings.memorydownline11
-        Dim DLine12 As Double = My.Settings.memorydownline12
 
         '
         ' code start
         '
-        For i As Integer = 0 To 34
-            MemoryLine(i) = New ArrayList
-        Next i
         For i As Integer = 0 To 34
             MemoryLine(i) = New ArrayList
         Next i
@@ -1014,24 +972,6 @@ Public Class ProcessForm
             ' Operating time treats every line read, header included, as one cycle.
             INTOperatingTime = INTShotCycleTime * ProcessLineCount
 
-            year = ProcessDateTime.Item(ProcessDateTime.Count - 1).Year '現在年月日時刻統計測
-            month = ProcessDateTime.Item(ProcessDateTime.Count - 1).Month '現在年月日時刻統計測
-            day = ProcessDateTime.Item(ProcessDateTime.Count - 1).Day '現在年月日時刻統計測
-            hour = ProcessDateTime.Item(ProcessDateTime.Count - 1).Hour '現在年月日時刻統計測
-            minute = ProcessDateTime.Item(ProcessDateTime.Count - 1).Minute '現在年月日時刻統計測
-            second = ProcessDateTime.Item(ProcessDateTime.Count - 1).Second '現在年月日時刻統計測
-            startyear = ProcessDateTime.Item(0).Year '統計開始年月日時刻統計測
-            startmonth = ProcessDateTime.Item(0).Month '統計開始年月日時刻統計測
-            startday = ProcessDateTime.Item(0).Day '統計開始年月日時刻統計測
-            starthour = ProcessDateTime.Item(0).Hour '統計開始年月日時刻統計測
-            startminute = ProcessDateTime.Item(0).Minute '統計開始年月日時刻統計測
-            startsecond = ProcessDateTime.Item(0).Second '統計開始年月日時刻統計測
-            totalyear = year - startyear
-            totalmonth = month - startmonth
-            totalday = day - startday
-            totalhour = hour - starthour
-            totalminute = minute - startminute
-            totalsecond = second - startsecond
             ' The seconds from the first shot to the last. For example, a first shot at 08:00:00
             ' and a last at 10:30:00 on the same day give 9000 s.
             TotalTime = DateDiff(DateInterval.Second, ProcessDateTime.Item(0), ProcessDateTime.Item(ProcessDateTime.Count - 1)) '全経過時間
@@ -1135,24 +1075,6 @@ Public Class ProcessForm
         INTShotCycleTime = Cycletime.Text
         INTOperatingTime = INTShotCycleTime * ProcessLineCount
 
-        year = ProcessDateTime.Item(ProcessDateTime.Count - 1).Year '現在年月日時刻統計測
-        month = ProcessDateTime.Item(ProcessDateTime.Count - 1).Month '現在年月日時刻統計測
-        day = ProcessDateTime.Item(ProcessDateTime.Count - 1).Day '現在年月日時刻統計測
-        hour = ProcessDateTime.Item(ProcessDateTime.Count - 1).Hour '現在年月日時刻統計測
-        minute = ProcessDateTime.Item(ProcessDateTime.Count - 1).Minute '現在年月日時刻統計測
-        second = ProcessDateTime.Item(ProcessDateTime.Count - 1).Second '現在年月日時刻統計測
-        startyear = ProcessDateTime.Item(0).Year '統計開始年月日時刻統計測
-        startmonth = ProcessDateTime.Item(0).Month '統計開始年月日時刻統計測
-        startday = ProcessDateTime.Item(0).Day '統計開始年月日時刻統計測
-        starthour = ProcessDateTime.Item(0).Hour '統計開始年月日時刻統計測
-        startminute = ProcessDateTime.Item(0).Minute '統計開始年月日時刻統計測
-        startsecond = ProcessDateTime.Item(0).Second '統計開始年月日時刻統計測
-        totalyear = year - startyear
-        totalmonth = month - startmonth
-        totalday = day - startday
-        totalhour = hour - starthour
-        totalminute = minute - startminute
-        totalsecond = second - startsecond
         TotalTime = DateDiff(DateInterval.Second, ProcessDateTime.Item(0), ProcessDateTime.Item(ProcessDateTime.Count - 1)) '全経過時間
         Operatingrate = Math.Round(INTOperatingTime / TotalTime * 100, 1) '稼働率
         If Operatingrate > 100 Then
@@ -1221,8 +1143,6 @@ Public Class ProcessForm
     ' リサイズイベント
     '******************************
     Private Sub ProcessForm_Resize()
-        Dim panelWidth As Integer = ProcessFlowLayoutPanel1.Width
-        Dim panelHeight As Integer = ProcessFlowLayoutPanel1.Height
         Dim columns = 0
         Dim visibleCount As Integer = 0
         For index As Integer = 1 To 2
@@ -1468,16 +1388,14 @@ Public Class ProcessForm
         ' resources for the current UI culture at that point. The last line of the ini file wins,
         ' an empty file leaves ja-JP, and an unknown culture name throws.
         If My.Computer.FileSystem.FileExists(processinifile) Then
-            Dim strline As String
             Dim culture As String = "ja-JP"
             Dim freenum As Integer = FreeFile()
             FileOpen(freenum, processinifile, OpenMode.Input)
             Do While Not (EOF(freenum))
-                strline = LineInput(freenum)
-                culture = strline
+                culture = LineInput(freenum)
             Loop
             FileClose(freenum)
-            My.Application.ChangeUICulture((culture))
+            My.Application.ChangeUICulture(culture)
         End If
 
         ' --- この呼び出しは、Windows フォーム デザイナで必要です。---
@@ -1497,21 +1415,9 @@ Public Class ProcessForm
         FileClose(freenum)
 
     End Sub
-    Private Sub ProcessWriteCulture(ByVal culture As String)
-
-        If Not My.Computer.FileSystem.DirectoryExists(processinipath) Then
-            System.IO.Directory.CreateDirectory(processinipath)
-        End If
-        Dim freenum As Integer = FreeFile()
-        FileOpen(freenum, processinifile, OpenMode.Output)
-        PrintLine(freenum, culture)
-        FileClose(freenum)
-
-    End Sub
 
     Private Sub EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem.Click
         Dim culture As String = "en-US"
-        ProcessWriteCulture(culture)
         ProcessFormWriteCulture(culture)
         ' The culture is read only in New, so the new language appears the next time the form is
         ' created; the message tells the user so.
@@ -1520,14 +1426,12 @@ Public Class ProcessForm
 
     Private Sub 日本語ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 日本語ToolStripMenuItem.Click
         Dim culture As String = "ja-JP"
-        ProcessWriteCulture(culture)
         ProcessFormWriteCulture(culture)
         ProcessLanguageMsg()
     End Sub
 
     Private Sub 中文ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中文ToolStripMenuItem.Click
         Dim culture As String = "zh-TW"
-        ProcessWriteCulture(culture)
         ProcessFormWriteCulture(culture)
         ProcessLanguageMsg()
 
@@ -1535,7 +1439,6 @@ Public Class ProcessForm
 
     Private Sub 中文ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 中文ToolStripMenuItem1.Click
         Dim culture As String = "zh-CN"
-        ProcessWriteCulture(culture)
         ProcessFormWriteCulture(culture)
         ProcessLanguageMsg()
 

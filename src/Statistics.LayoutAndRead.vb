@@ -227,11 +227,6 @@ Partial Public Class Statistics
 
     Private Sub StatisticsForm_Resize()
 
-        ' W and H are read here, but sizing below uses Me.Width and FlowLayoutPanel1.Height
-        ' directly.
-        Dim W As Integer = FlowLayoutPanel1.Width
-        Dim H As Integer = FlowLayoutPanel1.Height
-
         Dim MaxRows As Integer = 0  'コントロールの最大表示行数
         Dim MaxCount As Integer = 0 '実際にコントロールを表示している回数
 
@@ -385,11 +380,6 @@ Partial Public Class Statistics
         Dim stopWatch As New Stopwatch()
         '計測開始
         stopWatch.Start()
-
-        '----------------------------------------
-        'データ保持に使用する配列数はメモリーの大きさで判断
-        '32Bit(2GB)の場合　25
-        Dim DataArrayNum As Integer = My.Settings.memoryupline1
 
         ' Lines whose index is below LineCount are skipped and the rest are parsed. Because
         ' LineCount rises with i once they match, it ends equal to the number of lines read, so a

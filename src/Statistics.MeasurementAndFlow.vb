@@ -20,7 +20,6 @@ Partial Public Class Statistics
         ' Measurement mode polls the open file on the timer; statistics mode stops polling.
         Timer1.Enabled = True
         Me.Text = My.Resources.MMS計測データ & " " & FileName
-        Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         計測ToolStripMenuItem.Checked = True
         統計ToolStripMenuItem.Checked = False
         ProcessOperationmode = False
@@ -30,8 +29,6 @@ Partial Public Class Statistics
     Private Sub 統計ToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 統計ToolStripMenuItem.Click
         Timer1.Enabled = False
         Me.Text = My.Resources.MMS統計データ & " " & System.IO.Path.GetFileNameWithoutExtension(FileName)
-        Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        item.Checked = True
         統計ToolStripMenuItem.Checked = True
         計測ToolStripMenuItem.Checked = False
         ProcessOperationmode = True
@@ -283,9 +280,6 @@ System.IO.FileShare.ReadWrite)
             ModuleNumber = 4
         End If
 
-        Dim tiChnum As Integer
-
-        tiChnum = chdata.Length
         ' Placeholder for the time column, so chtitle indexes match data-row column indexes.
         chtitle.Add("0")
         Dim tempStr_Statistics As String

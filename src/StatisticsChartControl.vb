@@ -105,8 +105,6 @@ Public Class StatisticsChartControl
         ' Snaps the cursor to whole point positions, which map one to one onto shots.
         FCursor.Interval = 1 'ｶｰｿﾙ最小位置
 
-        Dim SelectionArea As DataVisualization.Charting.ChartArea
-        SelectionArea = New ChartArea
         ' Handlers read FCursor directly, so Load must have run before any cursor event.
         Chart1.ChartAreas("ChartArea1").CursorX = FCursor
 
@@ -121,7 +119,6 @@ Public Class StatisticsChartControl
     ''' Below 400 pixels the grid is hidden and the chart takes the whole width.
     ''' </summary>
     Private Sub StatisticsChartControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize
-        Dim Num As Control = CType(sender, Control)
         If sender.width < 400 Then
             Chart1.Width = sender.width
             DataGridViewStatistics.Visible = False

@@ -79,7 +79,6 @@ Public Class WaveForm
         FCursor.LineColor = Color.Red
         FCursor.IsUserEnabled = True
         FCursor.IsUserSelectionEnabled = True
-        Dim ChartArea1 As New System.Windows.Forms.DataVisualization.Charting.ChartArea
         With StatisticsChartControl1.Chart1.ChartAreas("ChartArea1")
             .CursorX = FCursor
             ' CursorX is FCursor at this point, so this overrides the IsUserEnabled set above and
