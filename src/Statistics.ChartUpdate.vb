@@ -26,11 +26,11 @@ Partial Public Class Statistics
                 ' All 32 series are cleared whatever ModuleNumber is. Series above ModuleNumber *
                 ' 8 stay empty, and the fill loop below must not pass 32.
                 For k = 1 To 32
-                    StatisticsChartControl1.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl1.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl1.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl1.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
                     ' Size 1 keeps markers on normal shots nearly invisible, so only the enlarged
                     ' NG markers stand out.
-                    StatisticsChartControl1.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl1.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -42,18 +42,18 @@ Partial Public Class Statistics
                 ' Starting at ChartCount adds only shots not yet drawn, so earlier points are
                 ' never added twice.
                 For j = ChartCount To IntegDat(i).Count - 1
-                    StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).Points.Add(IntegDat(i).Item(j))
+                    StatisticsChartControl1.Chart1.Series("Series" & i).Points.Add(IntegDat(i).Item(j))
                     ' Option Compare Text makes this test case-insensitive, so "ng" also marks the
                     ' shot.
                     If ShotNGJudge(j) = "NG" Then
                         ' The series style is set again so NG points show a circle even if the
                         ' clearing step above was skipped.
-                        StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl1.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
                         ' Points(j) reaches the point just added only if the series held exactly
                         ' ChartCount points before this loop. The chart index must stay in line
                         ' with the data index j.
-                        StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl1.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl1.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl1.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -62,9 +62,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl2.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl2.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl2.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl2.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl2.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl2.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -72,11 +72,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To PkPrs(i).Count - 1
-                    StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points.Add(PkPrs(i).Item(j))
+                    StatisticsChartControl2.Chart1.Series("Series" & i).Points.Add(PkPrs(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl2.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl2.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl2.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl2.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -85,9 +85,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl3.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl3.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl3.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl3.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl3.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl3.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -95,11 +95,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To IntegPkDat(i).Count - 1
-                    StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points.Add(IntegPkDat(i).Item(j))
+                    StatisticsChartControl3.Chart1.Series("Series" & i).Points.Add(IntegPkDat(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl3.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl3.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl3.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl3.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -108,20 +108,20 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl4.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl4.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl4.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl4.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl4.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl4.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
             End If
 
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To PkTime(i).Count - 1
-                    StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points.Add(PkTime(i).Item(j))
+                    StatisticsChartControl4.Chart1.Series("Series" & i).Points.Add(PkTime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl4.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl4.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl4.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl4.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -130,9 +130,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl5.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl5.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl5.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl5.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl5.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl5.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -140,11 +140,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To SectionAve(i).Count - 1
-                    StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points.Add(SectionAve(i).Item(j))
+                    StatisticsChartControl5.Chart1.Series("Series" & i).Points.Add(SectionAve(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl5.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl5.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl5.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl5.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -153,9 +153,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl6.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl6.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl6.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl6.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl6.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl6.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -163,11 +163,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To SectionInteg1(i).Count - 1
-                    StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg1(i).Item(j))
+                    StatisticsChartControl6.Chart1.Series("Series" & i).Points.Add(SectionInteg1(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl6.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl6.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl6.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl6.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -176,9 +176,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl7.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl7.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl7.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl7.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl7.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl7.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -186,11 +186,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To SectionInteg2(i).Count - 1
-                    StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points.Add(SectionInteg2(i).Item(j))
+                    StatisticsChartControl7.Chart1.Series("Series" & i).Points.Add(SectionInteg2(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl7.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl7.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl7.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl7.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -199,9 +199,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl8.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl8.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl8.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl8.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl8.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl8.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -209,11 +209,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To PointMoni(i).Count - 1
-                    StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points.Add(PointMoni(i).Item(j))
+                    StatisticsChartControl8.Chart1.Series("Series" & i).Points.Add(PointMoni(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl8.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl8.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl8.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl8.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -222,9 +222,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl9.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl9.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl9.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl9.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl9.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl9.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -232,11 +232,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To EjctDat(i).Count - 1
-                    StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points.Add(EjctDat(i).Item(j))
+                    StatisticsChartControl9.Chart1.Series("Series" & i).Points.Add(EjctDat(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl9.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl9.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl9.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl9.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -245,9 +245,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl10.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl10.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl10.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl10.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl10.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl10.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -255,11 +255,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To RiseTime(i).Count - 1
-                    StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points.Add(RiseTime(i).Item(j))
+                    StatisticsChartControl10.Chart1.Series("Series" & i).Points.Add(RiseTime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl10.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl10.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl10.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl10.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -268,9 +268,9 @@ Partial Public Class Statistics
             If Not 計測ToolStripMenuItem.Checked Then
 
                 For k = 1 To 32
-                    StatisticsChartControl11.Chart1.Series("Series" & CStr(k)).Points.Clear()
-                    StatisticsChartControl11.Chart1.Series("Series" & CStr(k)).MarkerStyle = MarkerStyle.Circle
-                    StatisticsChartControl11.Chart1.Series("Series" & CStr(k)).MarkerSize = 1
+                    StatisticsChartControl11.Chart1.Series("Series" & k).Points.Clear()
+                    StatisticsChartControl11.Chart1.Series("Series" & k).MarkerStyle = MarkerStyle.Circle
+                    StatisticsChartControl11.Chart1.Series("Series" & k).MarkerSize = 1
                 Next
 
             End If
@@ -278,11 +278,11 @@ Partial Public Class Statistics
             n2 = ModuleNumber * 8
             For i = 1 To n2
                 For j = ChartCount To Falltime(i).Count - 1
-                    StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points.Add(Falltime(i).Item(j))
+                    StatisticsChartControl11.Chart1.Series("Series" & i).Points.Add(Falltime(i).Item(j))
                     If ShotNGJudge(j) = "NG" Then
-                        StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).MarkerStyle = MarkerStyle.Circle
-                        StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points(j).MarkerSize = 5
-                        StatisticsChartControl11.Chart1.Series("Series" & CStr(i)).Points(j).MarkerColor = Color.Crimson
+                        StatisticsChartControl11.Chart1.Series("Series" & i).MarkerStyle = MarkerStyle.Circle
+                        StatisticsChartControl11.Chart1.Series("Series" & i).Points(j).MarkerSize = 5
+                        StatisticsChartControl11.Chart1.Series("Series" & i).Points(j).MarkerColor = Color.Crimson
                     End If
                     X = j
                 Next
@@ -293,10 +293,10 @@ Partial Public Class Statistics
                 ' The interval chart is cleared only when reading starts again from index 0. It
                 ' ignores 計測ToolStripMenuItem, unlike the other eleven charts.
                 If j = 0 Then
-                    StatisticsChartControl12.Chart1.Series("Series" & CStr(1)).Points.Clear()
+                    StatisticsChartControl12.Chart1.Series("Series1").Points.Clear()
                 End If
 
-                StatisticsChartControl12.Chart1.Series("Series" & CStr(1)).Points.Add(Interval.Item(j))
+                StatisticsChartControl12.Chart1.Series("Series1").Points.Add(Interval.Item(j))
                 X = j
 
             Next

@@ -172,22 +172,22 @@ Partial Public Class Statistics
                 System.Reflection.Assembly.GetExecutingAssembly().Location)
 
         ' The product version is appended with no space after "Version".
-        ToolStripStatusLabel6.Text = "Version" + ver.ProductVersion.ToString
+        ToolStripStatusLabel6.Text = "Version" + ver.ProductVersion
 
         ' Each chart's visibility is taken from its saved check box setting, and the number in the
         ' control name matches the number in the setting name.
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 1.ToString()).Visible = My.Settings.CheckBox1
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 2.ToString()).Visible = My.Settings.CheckBox2
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 3.ToString()).Visible = My.Settings.CheckBox3
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 4.ToString()).Visible = My.Settings.CheckBox4
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 5.ToString()).Visible = My.Settings.CheckBox5
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 6.ToString()).Visible = My.Settings.CheckBox6
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 7.ToString()).Visible = My.Settings.CheckBox7
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 8.ToString()).Visible = My.Settings.CheckBox8
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 9.ToString()).Visible = My.Settings.CheckBox9
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 10.ToString()).Visible = My.Settings.CheckBox10
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 11.ToString()).Visible = My.Settings.CheckBox11
-        FlowLayoutPanel1.Controls("StatisticsChartControl" + 12.ToString()).Visible = My.Settings.CheckBox12
+        FlowLayoutPanel1.Controls("StatisticsChartControl1").Visible = My.Settings.CheckBox1
+        FlowLayoutPanel1.Controls("StatisticsChartControl2").Visible = My.Settings.CheckBox2
+        FlowLayoutPanel1.Controls("StatisticsChartControl3").Visible = My.Settings.CheckBox3
+        FlowLayoutPanel1.Controls("StatisticsChartControl4").Visible = My.Settings.CheckBox4
+        FlowLayoutPanel1.Controls("StatisticsChartControl5").Visible = My.Settings.CheckBox5
+        FlowLayoutPanel1.Controls("StatisticsChartControl6").Visible = My.Settings.CheckBox6
+        FlowLayoutPanel1.Controls("StatisticsChartControl7").Visible = My.Settings.CheckBox7
+        FlowLayoutPanel1.Controls("StatisticsChartControl8").Visible = My.Settings.CheckBox8
+        FlowLayoutPanel1.Controls("StatisticsChartControl9").Visible = My.Settings.CheckBox9
+        FlowLayoutPanel1.Controls("StatisticsChartControl10").Visible = My.Settings.CheckBox10
+        FlowLayoutPanel1.Controls("StatisticsChartControl11").Visible = My.Settings.CheckBox11
+        FlowLayoutPanel1.Controls("StatisticsChartControl12").Visible = My.Settings.CheckBox12
         ' The saved column count is restored and laid out at once.
         FormColumns = My.Settings.FormColumn
         StatisticsForm_Resize()
