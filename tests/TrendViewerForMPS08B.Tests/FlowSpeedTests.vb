@@ -1,7 +1,7 @@
 Imports TrendViewerForMPS08B
 Imports Res = TrendViewerForMPS08B.My.Resources.Resources
 
-''' <summary>Issues 12 and 18: the flow speeds of the newest shot, in the statistics window and the waveform window.</summary>
+''' <summary>The flow speeds of the newest shot, in the statistics window and the waveform window.</summary>
 Public Class FlowSpeedTests
 
     ' CH1 passes 5 at 0.25 s and CH2 at 0.75 s: distance 100 gives 200. At 50 % of a peak of 10

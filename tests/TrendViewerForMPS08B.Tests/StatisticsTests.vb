@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports TrendViewerForMPS08B
 
-''' <summary>The statistics window's jobs, run on small made logs through the program's own code.</summary>
+''' <summary>What the statistics window does, run on small made logs through the program's own code.</summary>
 Public Class StatisticsTests
 
     Private Const Channels As Integer = 2

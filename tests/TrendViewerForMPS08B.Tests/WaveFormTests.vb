@@ -1,6 +1,6 @@
 Imports TrendViewerForMPS08B
 
-''' <summary>Issue 13, jobs 6 and 7: the 波形 button and the waveform window.</summary>
+''' <summary>The 波形 button and the waveform window.</summary>
 Public Class WaveFormTests
 
     Private Shared ReadOnly Rows As String() = {"0,0,0,", "0.25,6,0,", "0.5,8,1,", "0.75,9,7,", "1,4,9,"}
