@@ -332,12 +332,8 @@ Public Class ProcessChartControl
                 If Chart1.Series("Series" & i).Points.Count = 0 Then
                     Exit For
                 End If
-                If ChartValue(i) = 0 And Not ChartValue(i) = 0 Then
-                    ChartValue(i) = 0
-                Else
-                    ' Point index is the cursor position minus one.
-                    ChartValue(i) = Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0)
-                End If
+                ' Point index is the cursor position minus one.
+                ChartValue(i) = Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0)
             Next i
 
 

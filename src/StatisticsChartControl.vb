@@ -404,17 +404,8 @@ Public Class StatisticsChartControl
                 If Chart1.Series("Series" & i).Points.Count = 0 Then
                     Exit For
 
-                ElseIf ChartValue(i) = 0 And ChartValue(i) <> 0 Then
-                    ChartValue(i) = 0
-
-                ElseIf i = 1 Then
-
-                    ' The point under the cursor sits at index CursorPositon-1.
-                    ChartValue(i) = Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0)
-
-                ElseIf Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0) = 0 And Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0) <> 0 Then
-
                 Else
+                    ' The point under the cursor sits at index CursorPositon-1.
                     ChartValue(i) = Chart1.Series("Series" & i).Points(CursorPositon - 1).YValues(0)
                 End If
 
