@@ -13,7 +13,7 @@ Public Class ProcessForm
     'グラフの位置を連動させるかどうか
     Private Connection As Boolean = True
     Private SettingFileVisible As Boolean = True
-    Private TrendLord As Boolean = False
+    Private TrendLoaded As Boolean = False
 
     Public ProcessON As Boolean = False
     Public ProcessStatisticsOpenFileName As String
@@ -244,7 +244,7 @@ Public Class ProcessForm
         If logOFD.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
 
-            TrendLord = True
+            TrendLoaded = True
 
             Chart2.Titles.Item(0).Visible = True
             Chart3.Titles.Item(0).Visible = True
@@ -690,7 +690,7 @@ Public Class ProcessForm
             Else
                 MsgBox(My.Resources.String7 & FileName & My.Resources.String8 & vbCrLf & My.Resources.String9)
                 FileName = "" 'データが0個以下でファイル名をリセット
-                TrendLord = False ' no log is loaded now, so 更新 leaves the progress alone
+                TrendLoaded = False ' no log is loaded now, so 更新 leaves the progress alone
             End If
             If Not ProcessFormVisible Then
                 progresbarupdate = True
@@ -924,8 +924,8 @@ Public Class ProcessForm
     Public Sub ProcessSettingProgresbarUpdata()
 
         ' Runs only after a settings file has been chosen or assumed (SettingFileVisible) and a
-        ' log has been loaded (TrendLord).
-        If SettingFileVisible = True And TrendLord = True Then
+        ' log has been loaded (TrendLoaded).
+        If SettingFileVisible = True And TrendLoaded = True Then
             ProductionCountLabel.Text = My.Resources.String101 & ProductshotCount.Text 'ショット数ラベル決定
             CycleTimeLabel.Text = My.Resources.String102 & Cycletime.Text '計測時間ラベル決定
             ShotOKCount = 0
@@ -1037,7 +1037,7 @@ Public Class ProcessForm
 
     ''' <summary>
     ''' Timer counterpart of ProcessSettingProgresbarUpdata. It runs on every tick without that
-    ''' method's SettingFileVisible/TrendLord check, and the two calculations should stay in step.
+    ''' method's SettingFileVisible/TrendLoaded check, and the two calculations should stay in step.
     ''' </summary>
     Private Sub ProcessProgressMeasurement()
         '******************************
@@ -1246,7 +1246,7 @@ Public Class ProcessForm
         ModuleNumber = 1
         CH_processMaxcountLog = 0 '最大数(上部表示数)
 
-        TrendLord = True
+        TrendLoaded = True
 
         Chart2.Titles.Item(0).Visible = True
         Chart3.Titles.Item(0).Visible = True
@@ -1309,7 +1309,7 @@ Public Class ProcessForm
     Private Sub ProcessForm_Close(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosed
         ''統計モード開始を０に戻す
         Statistics.processmode = 0
-        Statistics.processsettinglordfirstcount = 0
+        Statistics.processsettingloadfirstcount = 0
     End Sub
 
     'Logファイル名から年月日を表す時刻を返す

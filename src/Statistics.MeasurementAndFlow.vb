@@ -164,7 +164,7 @@ Partial Public Class Statistics
         Dim flowlistcount As Integer = -2
         Flowtempfilename = FlowWaveFileName(flowlistcount)
         If File.Exists(Flowtempfilename) = True Then
-            FlowWaveDateRead(Flowtempfilename)
+            FlowWaveDataRead(Flowtempfilename)
             FlowSpeedLogSave()
         Else
             ' The message shows once until the flag is reset, since the timer would otherwise
@@ -208,7 +208,7 @@ Partial Public Class Statistics
         Return IO.Path.GetDirectoryName(FlowLogfilename) & "\" & Path.GetFileName(FlowLogfilename)
     End Function
 
-    Sub FlowWaveDateRead(ByVal Flowtempfilename As String)
+    Sub FlowWaveDataRead(ByVal Flowtempfilename As String)
 
         ' Shared read/write lets the file be read while another process still holds it open for
         ' writing.

@@ -37,7 +37,7 @@ Partial Public Class Statistics
     Dim ProcessIntegDat(34) As ArrayList
 
     Public processmode As Byte = 0
-    Public processsettinglordfirstcount As Integer = 0
+    Public processsettingloadfirstcount As Integer = 0
     Dim MemoryLine(34) As ArrayList
     Dim FormColumns As Integer = 1
     Dim MinimumHeight As Integer = 100

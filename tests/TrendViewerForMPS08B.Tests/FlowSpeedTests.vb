@@ -87,7 +87,7 @@ Public Class FlowSpeedTests
         Try
             form.FlowParameterSetting()
             LoadLog(form, log)
-            form.FlowWaveDateRead(WaveName(log, 3))
+            form.FlowWaveDataRead(WaveName(log, 3))
             Assert.Equal(Res.流速計算結果 & "200", form.ToolStripStatusLabel11.Text)
         Finally
             form.Close()
