@@ -520,7 +520,7 @@ Public Class WaveForm
     End Sub
 
     ''' <summary>
-    ''' Left, Up, Right and Down arrows (&amp;H25 to &amp;H28) step the selection on the Statistics
+    ''' Left, Up, Right and Down arrows step the selection on the Statistics
     ''' form, or for left and right on ProcessForm when Statistics has none. KeyPreview makes the
     ''' form see keys first.
     ''' </summary>
@@ -528,7 +528,7 @@ Public Class WaveForm
 
         Console.Write(e.KeyValue)
         Select Case e.KeyValue
-            Case &H25
+            Case Keys.Left
                 If Statistics.LastSelection IsNot Nothing Then
                     Statistics.Button1_Click(Statistics.LastSelection, e) 'すべて強制統計するため
                     Statistics.StatisticsChartControl1.WaveButton_Click()
@@ -537,7 +537,7 @@ Public Class WaveForm
                     ProcessForm.StatisticsChartControl1.ProcessWaveButton()
                 End If
 
-            Case &H27
+            Case Keys.Right
                 If Statistics.LastSelection IsNot Nothing Then
                     Statistics.Button2_Click(Statistics.LastSelection, e) 'すべて強制統計するため
                     Statistics.StatisticsChartControl1.WaveButton_Click()
@@ -546,10 +546,10 @@ Public Class WaveForm
                     ProcessForm.StatisticsChartControl1.ProcessWaveButton()
                 End If
 
-            Case &H28
+            Case Keys.Down
                 Statistics.Button3_Click(Statistics.LastSelection, e) 'すべて強制統計するため
                 Statistics.StatisticsChartControl1.WaveButton_Click()
-            Case &H26
+            Case Keys.Up
                 Statistics.Button4_Click(Statistics.LastSelection, e) 'すべて強制統計するため
                 Statistics.StatisticsChartControl1.WaveButton_Click()
 
