@@ -183,7 +183,7 @@ Partial Public Class Statistics
         ''日付とシリアル以外のファイル名の部分
         ''ファイル名の分割処理
 
-        FlowtempArray = (FlowtempFile.Split(CChar("_")))
+        FlowtempArray = FlowtempFile.Split("_"c)
         ' The base name needs at least one "_", or index 1 is out of range.
         Flowfname = FlowtempArray(1)
         For i As Integer = 2 To FlowtempArray.Length - 2
