@@ -24,9 +24,9 @@ Partial Public Class Statistics
     Sub ChartUpdateLine()
 
         '加载线的值
-        Dim line1, line2, line3, line4, line5, line6, line7, line8 As Double '温度上线1-8
-        Dim line9, line10, line11, line12, downline1, downline2, downline3, downline4 As Double '温度上线9-12 温度下线1-8
-        Dim downline5, downline6, downline7, downline8, downline9, downline10, downline11, downline12 As Double '温度下线9-12
+        Dim line1, line2, line3, line4, line5, line6, line7, line8 As Double '上限线1-8
+        Dim line9, line10, line11, line12, downline1, downline2, downline3, downline4 As Double '上限线9-12 下限线1-8
+        Dim downline5, downline6, downline7, downline8, downline9, downline10, downline11, downline12 As Double '下限线9-12
 
         ' Upper limits go in lineN and lower limits in downlineN, numbered by chart: line1 and
         ' downline1 belong to StatisticsChartControl1, line12 and downline12 to
@@ -108,7 +108,7 @@ Partial Public Class Statistics
 
 
         '设置线宽，颜色
-        '1-33 为了和temp实时统计的线有区分
+        '33、34 与通道线1-32区分
         For i = 0 To ChartCount - 1
 
             ' Width and colour are set again on every pass with the same values, so the result is
